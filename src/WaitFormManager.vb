@@ -1,0 +1,34 @@
+Imports TELTANORSystem.TELTANORNetBase
+Imports System.ComponentModel
+
+Public Class WaitFormManager
+
+    ''' <summary>
+    ''' One shared form is reused, and CloseWaitForm only hides it so it can be shown again.
+    ''' </summary>
+    Private Shared _waitForm As frmWait = New frmWait()
+
+    Private Shared WithEvents BW As BackgroundWorker = New BackgroundWorker()
+    Private Shared T As Threading.Thread
+
+    ''' <summary>
+    ''' Showing waits for RunWorkerCompleted, and RunWorkerAsync throws if the worker is still busy.
+    ''' </summary>
+    Friend Shared Sub ShowWaitForm(ByVal theMessage As String)
+        frmWait.WaitMessage = theMessage
+        BW.RunWorkerAsync()
+    End Sub
+
+    Friend Shared Sub CloseWaitForm()
+        _waitForm.Hide()
+    End Sub
+
+    Private Shared Sub ShowtheForm()
+        _waitForm.Show()
+    End Sub
+
+    Private Shared Sub BW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
+        ShowtheForm()
+    End Sub
+
+End Class
