@@ -141,8 +141,8 @@ Module EntryPoint
 #Region "Main"
     Sub main(ByVal cmdArgs As String())
         'multi-threaded exception handlers
-        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf TELTANORExceptionManager.TELTANORUnhandledApplicationExceptionHandler
-        AddHandler Application.ThreadException, AddressOf TELTANORExceptionManager.TELTANORThreadExceptionHandler
+        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf TELTANORUnhandledExceptionHandler
+        AddHandler Application.ThreadException, AddressOf TELTANORThreadExceptionHandler
 
         'Parse any passed command-line args by converting them into key pairs.
         'The program doesn't use the args, but TELTANORStartUp can.

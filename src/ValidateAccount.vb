@@ -115,7 +115,7 @@ Public Class ValidateAccount
         ' Check to see if the district and year coming in already exist in the 
         '   GLDSYS file. If so then Valid account stays true
         ' #######################################################################
-        For Each theObj In modGlobal._DistrictDictionary
+        For Each theObj In modGlobal._DistrictsDictionary
             ' After the loop theDist holds the matching district, and when none matches the method
             ' returns before theDist is used.
             theDist = CType(theObj.Value, TELTANORSystem.Databases.GLDSYS.DISTRICT)
@@ -224,7 +224,7 @@ Public Class ValidateAccount
         ' Check to see if the district and year coming in already exist in the 
         '   GLDSYS file. If so then Valid account stays true
         ' #######################################################################
-        For Each theObj In modGlobal._DistrictDictionary
+        For Each theObj In modGlobal._DistrictsDictionary
             theDist = CType(theObj.Value, TELTANORSystem.Databases.GLDSYS.DISTRICT)
             If theDist.No = _AcctDist AndAlso theDist.YrNo = _AcctYear Then
                 IsDist = True

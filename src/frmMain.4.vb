@@ -1,7 +1,7 @@
 Imports System.Text
 Imports System.Windows.Forms
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.QSSNetControls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.TELTANORNetControls
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -335,57 +335,57 @@ Partial Public Class frmMain
 
     Private Sub SetUpOtherIcons()
 
-        _EmployeeIcon = QSSSystem.QSSNetBase.QSSGlobal.GetQSSIcon("icoQSSPERRPTSELECTOR24").ToBitmap()
-        tsmAddToFavorites.Image = CType(QSSGlobal.GetQSSIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
-        tsmMoveFavouriteToTop.Image = CType(QSSGlobal.GetQSSIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
-        tsmMoveUp.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
-        tsmMoveDown.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
-        tsmMoveBottom.Image = CType(QSSGlobal.GetQSSIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
-        tsmRemoveFromFavourites.Image = CType(QSSGlobal.GetQSSIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
-        tsmClearFavorites.Image = CType(QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap, System.Drawing.Image)
+        _EmployeeIcon = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.GetTELTANORIcon("icoQSSPERRPTSELECTOR24").ToBitmap()
+        tsmAddToFavorites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
+        tsmMoveFavouriteToTop.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
+        tsmMoveUp.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
+        tsmMoveDown.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
+        tsmMoveBottom.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
+        tsmRemoveFromFavourites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
+        tsmClearFavorites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap, System.Drawing.Image)
 
-        tsmAddToMacro.Image = CType(QSSGlobal.GetQSSIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveToTop.Image = CType(QSSGlobal.GetQSSIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveUp.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveDown.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveToBottom.Image = CType(QSSGlobal.GetQSSIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
-        tsmMacrosRemoveFromMacros.Image = CType(QSSGlobal.GetQSSIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
-        tsmMacrosClearMacros.Image = CType(QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap, System.Drawing.Image)
+        tsmAddToMacro.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveToTop.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveUp.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveDown.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveToBottom.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
+        tsmMacrosRemoveFromMacros.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
+        tsmMacrosClearMacros.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap, System.Drawing.Image)
 
     End Sub
 
     Private Sub SetupMenuIcons()
 
-        mnuClearSettings.Image = CType(QSSGlobal.GetQSSIcon("icoTRASH24").ToBitmap, System.Drawing.Image)
-        mnuShowStatus.Image = CType(QSSGlobal.GetQSSIcon("icoQSSSTUDENTINFO24").ToBitmap, System.Drawing.Image)
-        mnuExit.Image = CType(QSSGlobal.GetQSSIcon("icoEXITS24").ToBitmap, System.Drawing.Image)
+        mnuClearSettings.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoTRASH24").ToBitmap, System.Drawing.Image)
+        mnuShowStatus.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoQSSSTUDENTINFO24").ToBitmap, System.Drawing.Image)
+        mnuExit.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoEXITS24").ToBitmap, System.Drawing.Image)
 
-        tsmGridOutput.Image = CType(QSSGlobal.GetQSSIcon("icoTABLE24").ToBitmap, System.Drawing.Image)
-        tsmPrint.Image = CType(QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
-        tsbSearch.Image = CType(QSSGlobal.GetQSSIcon("icoBINOCULR24").ToBitmap, System.Drawing.Image)
+        tsmGridOutput.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoTABLE24").ToBitmap, System.Drawing.Image)
+        tsmPrint.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
+        tsbSearch.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoBINOCULR24").ToBitmap, System.Drawing.Image)
 
-        tsmAddToFavorites.Image = CType(QSSGlobal.GetQSSIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
-        tsmMoveFavouriteToTop.Image = CType(QSSGlobal.GetQSSIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
-        tsmMoveUp.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
-        tsmMoveDown.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
-        tsmMoveBottom.Image = CType(QSSGlobal.GetQSSIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
-        tsmRemoveFromFavourites.Image = CType(QSSGlobal.GetQSSIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
-        tsmClearFavorites.Image = CType(QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap, System.Drawing.Image)
+        tsmAddToFavorites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
+        tsmMoveFavouriteToTop.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
+        tsmMoveUp.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
+        tsmMoveDown.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
+        tsmMoveBottom.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
+        tsmRemoveFromFavourites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
+        tsmClearFavorites.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap, System.Drawing.Image)
 
-        tsmAddToMacro.Image = CType(QSSGlobal.GetQSSIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveToTop.Image = CType(QSSGlobal.GetQSSIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveUp.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveDown.Image = CType(QSSGlobal.GetQSSIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
-        tsmMacrosMoveToBottom.Image = CType(QSSGlobal.GetQSSIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
-        tsmMacrosRemoveFromMacros.Image = CType(QSSGlobal.GetQSSIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
-        tsmMacrosClearMacros.Image = CType(QSSGlobal.GetQSSIcon("icoERASE24").ToBitmap, System.Drawing.Image)
+        tsmAddToMacro.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoADDROW24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveToTop.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoORDERDS24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveUp.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWUP24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveDown.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoMOVEROWDOWN24").ToBitmap, System.Drawing.Image)
+        tsmMacrosMoveToBottom.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoNETWORKDOWNLOAD224").ToBitmap, System.Drawing.Image)
+        tsmMacrosRemoveFromMacros.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
+        tsmMacrosClearMacros.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoERASE24").ToBitmap, System.Drawing.Image)
 
-        tsbAdd.Image = CType(QSSGlobal.GetQSSIcon("icoCREATE24").ToBitmap, System.Drawing.Image)
-        tsbInspect.Image = CType(QSSGlobal.GetQSSIcon("icoSEARCH224").ToBitmap, System.Drawing.Image)
-        tsbChange.Image = CType(QSSGlobal.GetQSSIcon("icoUP24").ToBitmap, System.Drawing.Image)
-        tsbDelete.Image = CType(QSSGlobal.GetQSSIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
-        tsbGridOutput.Image = CType(QSSGlobal.GetQSSIcon("icoTABLE24").ToBitmap, System.Drawing.Image)
-        tsbPrint.Image = CType(QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
+        tsbAdd.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoCREATE24").ToBitmap, System.Drawing.Image)
+        tsbInspect.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoSEARCH224").ToBitmap, System.Drawing.Image)
+        tsbChange.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoUP24").ToBitmap, System.Drawing.Image)
+        tsbDelete.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoDELETE24").ToBitmap, System.Drawing.Image)
+        tsbGridOutput.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoTABLE24").ToBitmap, System.Drawing.Image)
+        tsbPrint.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
 
         tsbInspect.Visible = False
         tsbChange.Visible = False
@@ -395,16 +395,16 @@ Partial Public Class frmMain
         tsbPrint.Enabled = True
 
         ' Tree images are stored under these keys so nodes can find them by name.
-        imgTree.Images.Add("NOACCESS", CType(QSSGlobal.GetQSSIcon("icoDOCNOACCESS24").ToBitmap, System.Drawing.Image))
-        imgTree.Images.Add("ACCESSOK", CType(QSSGlobal.GetQSSIcon("icoDOCOPTIONS24").ToBitmap, System.Drawing.Image))
-        imgTree.Images.Add("CLOSED", CType(QSSGlobal.GetQSSIcon("icoFOLDERCLOSED24").ToBitmap, System.Drawing.Image))
-        imgTree.Images.Add("OPEN", CType(QSSGlobal.GetQSSIcon("icoFOLDERMOVETO24").ToBitmap, System.Drawing.Image))
+        imgTree.Images.Add("NOACCESS", CType(TELTANORGlobal.GetTELTANORIcon("icoDOCNOACCESS24").ToBitmap, System.Drawing.Image))
+        imgTree.Images.Add("ACCESSOK", CType(TELTANORGlobal.GetTELTANORIcon("icoDOCOPTIONS24").ToBitmap, System.Drawing.Image))
+        imgTree.Images.Add("CLOSED", CType(TELTANORGlobal.GetTELTANORIcon("icoFOLDERCLOSED24").ToBitmap, System.Drawing.Image))
+        imgTree.Images.Add("OPEN", CType(TELTANORGlobal.GetTELTANORIcon("icoFOLDERMOVETO24").ToBitmap, System.Drawing.Image))
 
     End Sub
 
     Private Sub SeupToolbar()
 
-        tsbPrint.Image = CType(QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
+        tsbPrint.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
 
     End Sub
 

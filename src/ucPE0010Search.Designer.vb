@@ -26,34 +26,34 @@ Partial Class ucPE0010Search
         Dim DataGridViewCellStyle42 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle43 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Me.grpSearch = New System.Windows.Forms.GroupBox()
-        Me.qacctAccount = New QSSSystem.GUI.Controls.QSSAccountClass()
-        Me.qbtnLookup = New QSSSystem.GUI.Controls.QSSCommandButton()
+        Me.qacctAccount = New TELTANORSystem.GUI.Controls.TELTANORAccountClass()
+        Me.qbtnLookup = New TELTANORSystem.GUI.Controls.TELTANORCommandButton()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.qcbLiability = New QSSSystem.GUI.Controls.QSSCheckBox()
+        Me.qcbLiability = New TELTANORSystem.GUI.Controls.TELTANORCheckBox()
         Me.Label15 = New System.Windows.Forms.Label()
-        Me.qtbPostingCtl = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.qtbPostingCtl = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.Label12 = New System.Windows.Forms.Label()
-        Me.qdatAuditTo = New QSSSystem.GUI.Controls.QSSDateTimePicker()
-        Me.qtbDesc = New QSSSystem.GUI.Controls.QSSTextBox()
+        Me.qdatAuditTo = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
+        Me.qtbDesc = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.qdatActualTo = New QSSSystem.GUI.Controls.QSSDateTimePicker()
+        Me.qdatActualTo = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.qdatActualFrom = New QSSSystem.GUI.Controls.QSSDateTimePicker()
+        Me.qdatActualFrom = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.qdatAuditFrom = New QSSSystem.GUI.Controls.QSSDateTimePicker()
-        Me.qcbType = New QSSSystem.GUI.Controls.QSSComboBox()
+        Me.qdatAuditFrom = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
+        Me.qcbType = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
         Me.Label13 = New System.Windows.Forms.Label()
-        Me.qdatFrom = New QSSSystem.GUI.Controls.QSSDateTimePicker()
+        Me.qdatFrom = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.qdatTo = New QSSSystem.GUI.Controls.QSSDateTimePicker()
+        Me.qdatTo = New TELTANORSystem.GUI.Controls.TELTANORDateTimePicker()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label11 = New System.Windows.Forms.Label()
-        Me.qtbAuditID = New QSSSystem.GUI.Controls.QSSTextBox()
-        Me.qcbSource = New QSSSystem.GUI.Controls.QSSComboBox()
+        Me.qtbAuditID = New TELTANORSystem.GUI.Controls.TELTANORTextBox()
+        Me.qcbSource = New TELTANORSystem.GUI.Controls.TELTANORComboBox()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.grpResults = New System.Windows.Forms.GroupBox()
-        Me.qgrdResults = New QSSSystem.GUI.Controls.QSSGridNET()
+        Me.qgrdResults = New TELTANORSystem.GUI.Controls.TELTANORGridNET()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.grpSearch.SuspendLayout()
         Me.grpResults.SuspendLayout()
@@ -108,7 +108,7 @@ Partial Class ucPE0010Search
         Me.qacctAccount.AssociateLabelAutoSize = False
         Me.qacctAccount.AssociateLabelHighlightOnFocus = True
         Me.qacctAccount.AssociateLabelPadding = 5
-        Me.qacctAccount.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Left
+        Me.qacctAccount.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Left
         Me.qacctAccount.AssociateLabelText = "Set Fields"
         Me.qacctAccount.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qacctAccount.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -123,7 +123,7 @@ Partial Class ucPE0010Search
         Me.qacctAccount.FormattedText = ""
         Me.qacctAccount.FormattingEnabled = True
         Me.qacctAccount.GrowOnGotFocus = False
-        Me.qacctAccount.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.qacctAccount.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.qacctAccount.HasAssociateLabel = True
         Me.qacctAccount.IsMasterFile = False
         Me.qacctAccount.Location = New System.Drawing.Point(113, 133)
@@ -190,13 +190,13 @@ Partial Class ucPE0010Search
         Me.qtbPostingCtl.AssociateLabelAutoSize = False
         Me.qtbPostingCtl.AssociateLabelHighlightOnFocus = False
         Me.qtbPostingCtl.AssociateLabelPadding = 0
-        Me.qtbPostingCtl.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qtbPostingCtl.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qtbPostingCtl.AssociateLabelText = Nothing
         Me.qtbPostingCtl.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbPostingCtl.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbPostingCtl.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.qtbPostingCtl.ChangeBackColorOnFocus = True
-        Me.qtbPostingCtl.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Any
+        Me.qtbPostingCtl.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Any
         Me.qtbPostingCtl.Editable = True
         Me.qtbPostingCtl.EnforceLowerCase = False
         Me.qtbPostingCtl.EnforceNormalCase = False
@@ -224,19 +224,19 @@ Partial Class ucPE0010Search
         Me.qdatAuditTo.AssociateLabelAutoSize = False
         Me.qdatAuditTo.AssociateLabelHighlightOnFocus = False
         Me.qdatAuditTo.AssociateLabelPadding = 0
-        Me.qdatAuditTo.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatAuditTo.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatAuditTo.AssociateLabelText = Nothing
         Me.qdatAuditTo.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatAuditTo.CustomFormat = "MM/dd/yyyy"
-        Me.qdatAuditTo.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatAuditTo.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatAuditTo.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatAuditTo.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatAuditTo.Editable = True
         Me.qdatAuditTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatAuditTo.HasAssociateLabel = False
         Me.qdatAuditTo.Location = New System.Drawing.Point(198, 92)
         Me.qdatAuditTo.Name = "qdatAuditTo"
         Me.qdatAuditTo.Size = New System.Drawing.Size(89, 20)
-        Me.qdatAuditTo.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatAuditTo.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatAuditTo.TabIndex = 10
         Me.qdatAuditTo.TabStop = False
         Me.qdatAuditTo.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -248,13 +248,13 @@ Partial Class ucPE0010Search
         Me.qtbDesc.AssociateLabelAutoSize = False
         Me.qtbDesc.AssociateLabelHighlightOnFocus = False
         Me.qtbDesc.AssociateLabelPadding = 0
-        Me.qtbDesc.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qtbDesc.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qtbDesc.AssociateLabelText = Nothing
         Me.qtbDesc.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbDesc.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbDesc.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.qtbDesc.ChangeBackColorOnFocus = True
-        Me.qtbDesc.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Any
+        Me.qtbDesc.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Any
         Me.qtbDesc.Editable = True
         Me.qtbDesc.EnforceLowerCase = False
         Me.qtbDesc.EnforceNormalCase = False
@@ -282,19 +282,19 @@ Partial Class ucPE0010Search
         Me.qdatActualTo.AssociateLabelAutoSize = False
         Me.qdatActualTo.AssociateLabelHighlightOnFocus = False
         Me.qdatActualTo.AssociateLabelPadding = 0
-        Me.qdatActualTo.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatActualTo.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatActualTo.AssociateLabelText = Nothing
         Me.qdatActualTo.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatActualTo.CustomFormat = "MM/dd/yyyy"
-        Me.qdatActualTo.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatActualTo.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatActualTo.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatActualTo.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatActualTo.Editable = True
         Me.qdatActualTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatActualTo.HasAssociateLabel = False
         Me.qdatActualTo.Location = New System.Drawing.Point(198, 70)
         Me.qdatActualTo.Name = "qdatActualTo"
         Me.qdatActualTo.Size = New System.Drawing.Size(89, 20)
-        Me.qdatActualTo.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatActualTo.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatActualTo.TabIndex = 29
         Me.qdatActualTo.TabStop = False
         Me.qdatActualTo.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -314,19 +314,19 @@ Partial Class ucPE0010Search
         Me.qdatActualFrom.AssociateLabelAutoSize = False
         Me.qdatActualFrom.AssociateLabelHighlightOnFocus = False
         Me.qdatActualFrom.AssociateLabelPadding = 0
-        Me.qdatActualFrom.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatActualFrom.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatActualFrom.AssociateLabelText = Nothing
         Me.qdatActualFrom.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatActualFrom.CustomFormat = "MM/dd/yyyy"
-        Me.qdatActualFrom.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatActualFrom.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatActualFrom.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatActualFrom.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatActualFrom.Editable = True
         Me.qdatActualFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatActualFrom.HasAssociateLabel = False
         Me.qdatActualFrom.Location = New System.Drawing.Point(87, 70)
         Me.qdatActualFrom.Name = "qdatActualFrom"
         Me.qdatActualFrom.Size = New System.Drawing.Size(89, 20)
-        Me.qdatActualFrom.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatActualFrom.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatActualFrom.TabIndex = 28
         Me.qdatActualFrom.TabStop = False
         Me.qdatActualFrom.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -346,19 +346,19 @@ Partial Class ucPE0010Search
         Me.qdatAuditFrom.AssociateLabelAutoSize = False
         Me.qdatAuditFrom.AssociateLabelHighlightOnFocus = False
         Me.qdatAuditFrom.AssociateLabelPadding = 0
-        Me.qdatAuditFrom.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatAuditFrom.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatAuditFrom.AssociateLabelText = Nothing
         Me.qdatAuditFrom.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatAuditFrom.CustomFormat = "MM/dd/yyyy"
-        Me.qdatAuditFrom.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatAuditFrom.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatAuditFrom.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatAuditFrom.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatAuditFrom.Editable = True
         Me.qdatAuditFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatAuditFrom.HasAssociateLabel = False
         Me.qdatAuditFrom.Location = New System.Drawing.Point(87, 91)
         Me.qdatAuditFrom.Name = "qdatAuditFrom"
         Me.qdatAuditFrom.Size = New System.Drawing.Size(89, 20)
-        Me.qdatAuditFrom.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatAuditFrom.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatAuditFrom.TabIndex = 9
         Me.qdatAuditFrom.TabStop = False
         Me.qdatAuditFrom.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -369,7 +369,7 @@ Partial Class ucPE0010Search
         Me.qcbType.AssociateLabelAutoSize = False
         Me.qcbType.AssociateLabelHighlightOnFocus = False
         Me.qcbType.AssociateLabelPadding = 0
-        Me.qcbType.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qcbType.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qcbType.AssociateLabelText = Nothing
         Me.qcbType.BackColor = System.Drawing.Color.White
         Me.qcbType.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
@@ -377,7 +377,7 @@ Partial Class ucPE0010Search
         Me.qcbType.Editable = True
         Me.qcbType.FormattingEnabled = True
         Me.qcbType.GrowOnGotFocus = False
-        Me.qcbType.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.qcbType.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.qcbType.HasAssociateLabel = False
         Me.qcbType.IsMasterFile = False
         Me.qcbType.Items.AddRange(New Object() {"", "Encumbrance", "Liquidation"})
@@ -401,19 +401,19 @@ Partial Class ucPE0010Search
         Me.qdatFrom.AssociateLabelAutoSize = False
         Me.qdatFrom.AssociateLabelHighlightOnFocus = False
         Me.qdatFrom.AssociateLabelPadding = 0
-        Me.qdatFrom.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatFrom.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatFrom.AssociateLabelText = Nothing
         Me.qdatFrom.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatFrom.CustomFormat = "MM/dd/yyyy"
-        Me.qdatFrom.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatFrom.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatFrom.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatFrom.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatFrom.Editable = True
         Me.qdatFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatFrom.HasAssociateLabel = False
         Me.qdatFrom.Location = New System.Drawing.Point(87, 47)
         Me.qdatFrom.Name = "qdatFrom"
         Me.qdatFrom.Size = New System.Drawing.Size(89, 20)
-        Me.qdatFrom.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatFrom.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatFrom.TabIndex = 3
         Me.qdatFrom.TabStop = False
         Me.qdatFrom.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -442,19 +442,19 @@ Partial Class ucPE0010Search
         Me.qdatTo.AssociateLabelAutoSize = False
         Me.qdatTo.AssociateLabelHighlightOnFocus = False
         Me.qdatTo.AssociateLabelPadding = 0
-        Me.qdatTo.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qdatTo.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qdatTo.AssociateLabelText = Nothing
         Me.qdatTo.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
         Me.qdatTo.CustomFormat = "MM/dd/yyyy"
-        Me.qdatTo.DateOnError = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateOnErrorSpecs.UseHoldDateIfErrorInEntry
-        Me.qdatTo.DateTimeFormat = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDateTimeFormat.Shortdate
+        Me.qdatTo.DateOnError = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateOnErrorSpecs.UseHoldDateIfErrorInEntry
+        Me.qdatTo.DateTimeFormat = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDateTimeFormat.Shortdate
         Me.qdatTo.Editable = True
         Me.qdatTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.qdatTo.HasAssociateLabel = False
         Me.qdatTo.Location = New System.Drawing.Point(198, 47)
         Me.qdatTo.Name = "qdatTo"
         Me.qdatTo.Size = New System.Drawing.Size(89, 20)
-        Me.qdatTo.Style = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSDatePickerStyle.None
+        Me.qdatTo.Style = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORDatePickerStyle.None
         Me.qdatTo.TabIndex = 4
         Me.qdatTo.TabStop = False
         Me.qdatTo.Value = New Date(2009, 10, 2, 0, 0, 0, 0)
@@ -484,13 +484,13 @@ Partial Class ucPE0010Search
         Me.qtbAuditID.AssociateLabelAutoSize = False
         Me.qtbAuditID.AssociateLabelHighlightOnFocus = False
         Me.qtbAuditID.AssociateLabelPadding = 0
-        Me.qtbAuditID.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qtbAuditID.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qtbAuditID.AssociateLabelText = Nothing
         Me.qtbAuditID.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbAuditID.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtbAuditID.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.qtbAuditID.ChangeBackColorOnFocus = True
-        Me.qtbAuditID.ContentSpec = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSTextSpec.Any
+        Me.qtbAuditID.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Any
         Me.qtbAuditID.Editable = True
         Me.qtbAuditID.EnforceLowerCase = False
         Me.qtbAuditID.EnforceNormalCase = False
@@ -509,7 +509,7 @@ Partial Class ucPE0010Search
         Me.qcbSource.AssociateLabelAutoSize = False
         Me.qcbSource.AssociateLabelHighlightOnFocus = False
         Me.qcbSource.AssociateLabelPadding = 0
-        Me.qcbSource.AssociateLabelPosition = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSCaptionlabelPosition.Right
+        Me.qcbSource.AssociateLabelPosition = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORCaptionlabelPosition.Right
         Me.qcbSource.AssociateLabelText = Nothing
         Me.qcbSource.BackColor = System.Drawing.Color.White
         Me.qcbSource.BackColorOnUnEditable = System.Drawing.Color.LemonChiffon
@@ -517,7 +517,7 @@ Partial Class ucPE0010Search
         Me.qcbSource.Editable = True
         Me.qcbSource.FormattingEnabled = True
         Me.qcbSource.GrowOnGotFocus = False
-        Me.qcbSource.GrowToFit = QSSSystem.ConstantsAndStructures.QSSEnumerations.QSSControlGrowToFitSpecs.None
+        Me.qcbSource.GrowToFit = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORControlGrowToFitSpecs.None
         Me.qcbSource.HasAssociateLabel = False
         Me.qcbSource.IsMasterFile = False
         Me.qcbSource.Items.AddRange(New Object() {"", "Manual", "Payroll"})
@@ -570,7 +570,7 @@ Partial Class ucPE0010Search
         DataGridViewCellStyle42.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.qgrdResults.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle42
         Me.qgrdResults.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.qgrdResults.ColumnType = QSSSystem.GUI.Controls.QSSGridNET.GridColumnType.AllTextBox
+        Me.qgrdResults.ColumnType = TELTANORSystem.GUI.Controls.TELTANORGridNET.GridColumnType.AllTextBox
         DataGridViewCellStyle43.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle43.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle43.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -625,29 +625,29 @@ Partial Class ucPE0010Search
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents qtbAuditID As QSSSystem.GUI.Controls.QSSTextBox
-    Friend WithEvents qdatAuditTo As QSSSystem.GUI.Controls.QSSDateTimePicker
-    Friend WithEvents qdatAuditFrom As QSSSystem.GUI.Controls.QSSDateTimePicker
-    Friend WithEvents qdatTo As QSSSystem.GUI.Controls.QSSDateTimePicker
-    Friend WithEvents qdatFrom As QSSSystem.GUI.Controls.QSSDateTimePicker
+    Friend WithEvents qtbAuditID As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qdatAuditTo As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
+    Friend WithEvents qdatAuditFrom As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
+    Friend WithEvents qdatTo As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
+    Friend WithEvents qdatFrom As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents qgrdResults As QSSSystem.GUI.Controls.QSSGridNET
+    Friend WithEvents qgrdResults As TELTANORSystem.GUI.Controls.TELTANORGridNET
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents qcbType As QSSSystem.GUI.Controls.QSSComboBox
+    Friend WithEvents qcbType As TELTANORSystem.GUI.Controls.TELTANORComboBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents qcbSource As QSSSystem.GUI.Controls.QSSComboBox
+    Friend WithEvents qcbSource As TELTANORSystem.GUI.Controls.TELTANORComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents qdatActualFrom As QSSSystem.GUI.Controls.QSSDateTimePicker
+    Friend WithEvents qdatActualFrom As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents qdatActualTo As QSSSystem.GUI.Controls.QSSDateTimePicker
+    Friend WithEvents qdatActualTo As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents qtbDesc As QSSSystem.GUI.Controls.QSSTextBox
+    Friend WithEvents qtbDesc As TELTANORSystem.GUI.Controls.TELTANORTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents qtbPostingCtl As QSSSystem.GUI.Controls.QSSTextBox
+    Friend WithEvents qtbPostingCtl As TELTANORSystem.GUI.Controls.TELTANORTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents qcbLiability As QSSSystem.GUI.Controls.QSSCheckBox
-    Friend WithEvents qacctAccount As QSSSystem.GUI.Controls.QSSAccountClass
-    Friend WithEvents qbtnLookup As QSSSystem.GUI.Controls.QSSCommandButton
+    Friend WithEvents qcbLiability As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+    Friend WithEvents qacctAccount As TELTANORSystem.GUI.Controls.TELTANORAccountClass
+    Friend WithEvents qbtnLookup As TELTANORSystem.GUI.Controls.TELTANORCommandButton
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
 End Class

@@ -1,14 +1,14 @@
 Option Strict Off
 Option Explicit On
 
-Imports QSSSystem.Databases
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.ConstantsAndStructures
+Imports TELTANORSystem.Databases
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.ConstantsAndStructures
 Public Class ucPE0010Search
 
-    Private internalAcctControl As New QSSAccountClass
-    Private _AcctCol As New QSSAccountClassColumn
+    Private internalAcctControl As New TELTANORAccountClass
+    Private _AcctCol As New TELTANORAccountClassColumn
 
     Public ReadOnly Property HasEntry() As Boolean
         Get
@@ -159,11 +159,11 @@ Public Class ucPE0010Search
         Application.DoEvents()
 
         GLLookupWrapper.DontReturnAcct = False
-        GLLookupWrapper.SessionID = QSSClass.SessionID
-        GLLookupWrapper.UserDI = QSSClass.UserDiNo
-        GLLookupWrapper.UserYR = QSSClass.UserYear
-        GLLookupWrapper.UserSite = QSSClass.UserSite
-        GLLookupWrapper.DATAName = "AccountEntryList" & QSSClass.UserDiNo & QSSClass.UserYear
+        GLLookupWrapper.SessionID = TELTANORClass.SessionID
+        GLLookupWrapper.UserDI = TELTANORClass.UserDiNo
+        GLLookupWrapper.UserYR = TELTANORClass.UserYear
+        GLLookupWrapper.UserSite = TELTANORClass.UserSite
+        GLLookupWrapper.DATAName = "AccountEntryList" & TELTANORClass.UserDiNo & TELTANORClass.UserYear
 
         ' A nonzero result means the lookup is already open. Jumping to Out still clears the
         ' status and resets the cursor.
@@ -230,7 +230,7 @@ Out:
     ''' <summary>
     ''' Same setup as the Load handler, but from the given district and with lookup turned off.
     ''' </summary>
-    Private Shared Sub SetupAcct(ByVal theCombo As QSSAccountClass, ByVal holdDist As GLDSYS.DISTRICT)
+    Private Shared Sub SetupAcct(ByVal theCombo As TELTANORAccountClass, ByVal holdDist As GLDSYS.DISTRICT)
         theCombo.AllowQuestionMark = True
         theCombo.AllowLookUp = False
         theCombo.AllowDropList = False

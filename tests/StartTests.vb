@@ -1,0 +1,40 @@
+Imports ValdeTro
+
+<Collection("Program")>
+Public Class StartTests
+
+    Private Shared Function NodeTexts() As List(Of String)
+        Return Run(Function()
+                       Dim texts As New List(Of String)
+                       Dim pending As New Queue(Of TreeNode)(EntryPoint._mainForm.treeMain.Nodes.Cast(Of TreeNode)())
+                       Do While pending.Count > 0
+                           Dim n As TreeNode = pending.Dequeue()
+                           texts.Add(n.Text)
+                           For Each child As TreeNode In n.Nodes
+                               pending.Enqueue(child)
+                           Next
+                       Loop
+                       Return texts
+                   End Function)
+    End Function
+
+    <Fact>
+    Public Sub StartShowsTheMainWindowWithTheDistrictAndTheTree()
+        WaitFor(Function() EntryPoint._mainForm.Text.Contains("07 - Valley Unified School District"), "the caption")
+        Assert.StartsWith("GL Manual Payroll Encumbering", Run(Function() EntryPoint._mainForm.Text))
+        Dim texts As List(Of String) = NodeTexts()
+        Assert.Contains("Manual Payroll Encumbering Maintenance", texts)
+        Assert.Contains("Manual Payroll Encumbering Report", texts)
+    End Sub
+
+    <Fact>
+    Public Sub MaintenanceNodeShowsTheSearchPanelWithSearchAndAdd()
+        Dim form As frmMain = EntryPoint._mainForm
+        Dim node As TreeNode = Run(Function() form.treeMain.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Manual Payroll Encumbering Maintenance"))
+        Raise(form.treeMain, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+        Raise(form.treeMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.True(Run(Function() form.UcPESearch1.Visible))
+        Assert.True(Run(Function() form.tsbSearch.Enabled))
+        Assert.True(Run(Function() form.tsbAdd.Enabled))
+    End Sub
+End Class
