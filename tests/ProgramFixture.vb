@@ -31,12 +31,18 @@ End Class
 
 ''' <summary>Drives the program's forms from a test: calls on the UI thread, waits, answers message boxes.</summary>
 Public Module UI
+    ''' <summary>Calls on the UI thread; a UI thread held by an unexpected modal window fails the test instead of hanging it.</summary>
     Public Function Run(Of T)(ByVal f As Func(Of T)) As T
-        Return CType(ValdeTro.EntryPoint._mainForm.Invoke(f), T)
+        Dim pending As IAsyncResult = ValdeTro.EntryPoint._mainForm.BeginInvoke(f)
+        If Not pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(30)) Then Throw New TimeoutException("The UI thread did not answer (is a modal window open?)")
+        Return CType(ValdeTro.EntryPoint._mainForm.EndInvoke(pending), T)
     End Function
 
     Public Sub Run(ByVal a As Action)
-        ValdeTro.EntryPoint._mainForm.Invoke(a)
+        Run(Function()
+                a()
+                Return True
+            End Function)
     End Sub
 
     ''' <summary>Starts an action on the UI thread without waiting, for one that shows a modal box.</summary>
