@@ -71,7 +71,7 @@ Public Class ProcessPE0010
         Dim size As Integer = CInt(MH.strRec_Size)
         For i As Integer = 0 To CInt(MH.strNum_Recs) - 1
             Dim rec As String = Mid(strInfo, i * size + 1, size)
-            table.Rows.Add(Date.ParseExact(Mid(rec, 1, 8), "yyyyMMdd", Nothing), Trim(Mid(rec, 9, 30)), CDec(Val(Mid(rec, 39, 13))),
+            table.Rows.Add(Date.ParseExact(Mid(rec, 1, 8), "yyyyMMdd", Nothing), Trim(Mid(rec, 9, 30)), Decimal.Parse(Mid(rec, 39, 13), Globalization.CultureInfo.InvariantCulture),
                 If(Mid(rec, 52, 1) = "L", "Liquidation", "Encumbrance"), FormatAccount(Trim(Mid(rec, 53, 50))),
                 If(Mid(rec, 103, 1) = "P", "Payroll", "Manual"), Mid(rec, 104, 1), ShowDate(Mid(rec, 105, 8)), Trim(Mid(rec, 113, 6)),
                 ShowDate(Mid(rec, 119, 8)), Format(Val(Mid(rec, 127, 6)), "00:00:00"), Trim(Mid(rec, 133, 8)))

@@ -552,6 +552,35 @@ Namespace TELTANORSystem.GUI.Controls
             If Not _clearing Then RaiseEvent Dirty("CellChanged")
         End Sub
 
+        ' Mono's grid, unlike the framework's, rebuilds its generated columns when its window is
+        ' created (a grid first shown after binding) or its binding context changes, which drops
+        ' the headers, widths, order and sort glyph set after binding; they are kept across it.
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            Dim kept As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.DisplayIndex).ToList()
+            MyBase.OnHandleCreated(e)
+            RestoreLayout(kept)
+        End Sub
+
+        Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+            Dim kept As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.DisplayIndex).ToList()
+            MyBase.OnBindingContextChanged(e)
+            RestoreLayout(kept)
+        End Sub
+
+        Private Sub RestoreLayout(ByVal kept As List(Of DataGridViewColumn))
+            For Each old As DataGridViewColumn In kept
+                If Not Columns.Contains(old.Name) Then Continue For
+                Dim col As DataGridViewColumn = Columns(old.Name)
+                col.HeaderText = old.HeaderText
+                col.HeaderCell.Style = old.HeaderCell.Style
+                col.HeaderCell.SortGlyphDirection = old.HeaderCell.SortGlyphDirection
+                col.MinimumWidth = old.MinimumWidth
+                col.Width = old.Width
+                ' Mono takes any display index and renumbers the columns by it: this one goes last.
+                col.DisplayIndex = Columns.Count
+            Next
+        End Sub
+
         ''' <summary>Writes the visible columns, in display order, with a header row, to a CSV file in
         ''' the output folder, and tells the user where it went.</summary>
         Public Sub OutputGrid()

@@ -58,6 +58,13 @@ Namespace TELTANORSystem.TELTANORNetBase
 
         Public Sub New(ByVal form As Form)
             _form = form
+            ' Mono paints the progress bar through a back buffer that only a resize or Dispose frees;
+            ' left to its finalizer it fails once the display is gone and the program hangs on exit.
+            AddHandler _bar.VisibleChanged, Sub()
+                                                If _bar.Visible Then Return
+                                                _bar.ProgressBar.Width += 1
+                                                _bar.ProgressBar.Width -= 1
+                                            End Sub
         End Sub
 
         Public Sub SetUpStatusStrips(ByVal b1 As Boolean, ByVal b2 As Boolean, ByVal b3 As Boolean, ByVal b4 As Boolean, ByVal b5 As Boolean,
