@@ -386,6 +386,7 @@ Friend Class frmPE0010Data
     Private Sub FinishedAdd()
         'Reset Dirty Flag
         _DirtyFields = False
+        _DirtyGrid = False
 
         RemoveHandler _ProcessPE0010.NotifyRecordAdded, AddressOf FinishedAdd
         FormHolding(False)

@@ -59,6 +59,17 @@ Namespace TELTANORSystem.GUI.Controls
             End Function
         End Class
 
+        ''' <summary>Setting "" blanks the box, a drop-down list's selection included.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal v As String)
+                If String.IsNullOrEmpty(v) Then SelectedIndex = -1
+                MyBase.Text = v
+            End Set
+        End Property
+
         Public Sub AddItem(ByVal displayText As String, ByVal key As String)
             Items.Add(New ListItem(displayText, key))
         End Sub
@@ -100,6 +111,7 @@ Namespace TELTANORSystem.GUI.Controls
         Private _savedFormat As DateTimePickerFormat
         Private _savedCustomFormat As String
 
+        ' Mono repaints a picker whose Format stays Custom only when asked, hence the Invalidate calls.
         Public Sub ClearDate()
             If _cleared Then Return
             _savedFormat = Format : _savedCustomFormat = CustomFormat
@@ -108,6 +120,7 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.CustomFormat = " "
             MyBase.Format = DateTimePickerFormat.Custom
             _busy = False
+            Invalidate()
         End Sub
 
         Private Sub Unclear()
@@ -117,6 +130,7 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.CustomFormat = _savedCustomFormat
             MyBase.Format = _savedFormat
             _busy = False
+            Invalidate()
         End Sub
 
         Public Shadows Property Value As Date
@@ -519,7 +533,8 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>Makes the row current and scrolls it into view, if it exists.</summary>
         Public Sub GoToRow(ByVal row As Integer)
             If row < 0 OrElse row >= Rows.Count Then Return
-            Dim col As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            ' Mono's Columns.GetFirstColumn(Visible) finds no column, so the first is looked for here.
+            Dim col As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault()
             If col IsNot Nothing AndAlso Rows(row).Visible Then CurrentCell = Rows(row).Cells(col.Index)
         End Sub
 
