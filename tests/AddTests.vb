@@ -72,8 +72,8 @@ Public Class AddTests
         Run(Sub() main.tsmSearch.PerformClick())
         WaitFor(Function() main.UcPESearch1.qgrdResults.Visible AndAlso main.UcPESearch1.qgrdResults.RowCount = 2, "the saved rows")
         Dim rows As List(Of String) = Run(Function() main.UcPESearch1.qgrdResults.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells("Desc").Value, r.Cells("AcctClass").Value, r.Cells("Type").Value, r.Cells("Amount").Value, r.Cells("Source").Value, r.Cells("AuditID").Value)).ToList())
-        Assert.Contains("AddTests batch enc|10-1000-100-00-001|Encumbrance|1234.5|Manual|jsmith", rows)
-        Assert.Contains("AddTests batch liq|10-1000-200-00-001|Liquidation|100|Manual|jsmith", rows)
+        Assert.Contains("AddTests batch enc|10-1000-100-00-001|Encumbrance|1234.50|Manual|jsmith", rows)
+        Assert.Contains("AddTests batch liq|10-1000-200-00-001|Liquidation|100.00|Manual|jsmith", rows)
         Run(Sub() main.UcPESearch1.qtbDesc.Clear())
     End Sub
 
