@@ -86,12 +86,26 @@ Namespace TELTANORSystem.TELTANORNetBase
     Public Class TELTANORFormPrinter
         Public Shared Sub PrintForm(ByVal form As Form, ByVal b1 As Boolean, ByVal b2 As Boolean)
             Dim file As String = Path.Combine(TELTANORGlobal.OutputFolder(), "PrintScreen_" & form.Name & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".png")
-            Using bmp As New Bitmap(form.Width, form.Height)
-                form.DrawToBitmap(bmp, New Rectangle(0, 0, form.Width, form.Height))
+            ' What the screen shows of the form (Mono's DrawToBitmap leaves out the child controls), once every
+            ' control has repainted: the menu that started the print may just have covered part of it.
+            Invalidate(form)
+            Application.DoEvents()
+            Dim area As Rectangle = form.RectangleToScreen(form.ClientRectangle)
+            Using bmp As New Bitmap(area.Width, area.Height)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.CopyFromScreen(area.Location, Point.Empty, area.Size)
+                End Using
                 bmp.Save(file, Imaging.ImageFormat.Png)
             End Using
             TELTANORGlobal.AddStatus(1, "Screen printed to " & file)
             MsgBox("Screen printed to " & file, MsgBoxStyle.Information)
+        End Sub
+
+        Private Shared Sub Invalidate(ByVal c As Control)
+            c.Invalidate()
+            For Each child As Control In c.Controls
+                Invalidate(child)
+            Next
         End Sub
     End Class
 

@@ -7,6 +7,7 @@ Imports System.Threading
 ''' form on its own STA thread. Every test class of the "Program" collection shares it.
 ''' </summary>
 Public Class ProgramFixture
+    Implements IDisposable
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "ValdeTroTests_" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
@@ -21,6 +22,21 @@ Public Class ProgramFixture
             If Now > until Then Throw New TimeoutException("The main window did not come up.")
             Thread.Sleep(100)
         Loop
+    End Sub
+
+    ''' <summary>Disposes the status strips' progress bars while the display is still there. Under Mono, one that
+    ''' has been shown (a search shows it) is disposed twice over when the test domain unloads, and the run
+    ''' then ends in an error after its summary.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Run(Sub()
+                   For Each f As Form In Application.OpenForms
+                       For Each strip As StatusStrip In f.Controls.OfType(Of StatusStrip)()
+                           For Each bar As ToolStripProgressBar In strip.Items.OfType(Of ToolStripProgressBar)().ToList()
+                               bar.Dispose()
+                           Next
+                       Next
+                   Next
+               End Sub)
     End Sub
 End Class
 
