@@ -7,8 +7,7 @@ Public Class AddTests
     ''' <summary>Shows the search panel and opens the data form with Options > Add.</summary>
     Private Shared Function OpenDataForm() As frmPE0010Data
         Dim main As frmMain = EntryPoint._mainForm
-        Dim node As TreeNode = Run(Function() main.treeMain.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Manual Payroll Encumbering Maintenance"))
-        Raise(main.treeMain, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+        ClickNode("Manual Payroll Encumbering Maintenance")
         Run(Sub() main.tsmAdd.PerformClick())
         Return WaitForForm(Of frmPE0010Data)()
     End Function

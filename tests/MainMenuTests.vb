@@ -9,13 +9,6 @@ Imports ValdeTro
 <Collection("Program")>
 Public Class MainMenuTests
 
-    Private Shared Sub ClickNode(ByVal text As String)
-        Dim form As frmMain = EntryPoint._mainForm
-        Dim node As TreeNode = Run(Function() form.treeMain.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = text))
-        Raise(form.treeMain, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
-        Raise(form.treeMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-    End Sub
-
     ''' <summary>Answers the printer's message and checks the image it names: the form's size, not blank.</summary>
     Private Shared Function PrintedImage(ByVal form As Form) As Bitmap
         Dim message As String = AnswerMessage()

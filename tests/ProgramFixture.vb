@@ -101,4 +101,12 @@ Public Module UI
     Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
         Run(Sub() target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {args}))
     End Sub
+
+    ''' <summary>Clicks a node under the tree's group as the user's mouse would (press, then release).</summary>
+    Public Sub ClickNode(ByVal text As String)
+        Dim tree As TreeView = ValdeTro.EntryPoint._mainForm.treeMain
+        Dim node As TreeNode = Run(Function() tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = text))
+        Raise(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+        Raise(tree, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
 End Module

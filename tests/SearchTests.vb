@@ -11,9 +11,7 @@ Public Class SearchTests
     End Property
 
     Private Shared Sub ShowPanel()
-        Dim node As TreeNode = Run(Function() Main.treeMain.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Manual Payroll Encumbering Maintenance"))
-        Raise(Main.treeMain, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
-        Raise(Main.treeMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        ClickNode("Manual Payroll Encumbering Maintenance")
     End Sub
 
     ''' <summary>Options > Search, then the descriptions of the rows shown, in order.</summary>

@@ -30,9 +30,7 @@ Public Class StartTests
     <Fact>
     Public Sub MaintenanceNodeShowsTheSearchPanelWithSearchAndAdd()
         Dim form As frmMain = EntryPoint._mainForm
-        Dim node As TreeNode = Run(Function() form.treeMain.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Manual Payroll Encumbering Maintenance"))
-        Raise(form.treeMain, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
-        Raise(form.treeMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        ClickNode("Manual Payroll Encumbering Maintenance")
         Assert.True(Run(Function() form.UcPESearch1.Visible))
         Assert.True(Run(Function() form.tsbSearch.Enabled))
         Assert.True(Run(Function() form.tsbAdd.Enabled))
