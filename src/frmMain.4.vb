@@ -228,7 +228,7 @@ Partial Public Class frmMain
 
                 End If
 
-                _ReportForm.ReportSelection = "pe0010"  '.selected report name must match names used to determine data forms in frmReport.DataForm  
+                _ReportForm.ReportSelection = "PE0010"  '.selected report name must match names used to determine data forms in frmReport.DataForm  
 
                 rptLaunched = _ReportForm
 

@@ -350,7 +350,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ShowJobScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowJobScript.Click
 
-        EntryPoint.JobScriptForm.Show()
+        frmJobScript.Show()
 
     End Sub
 

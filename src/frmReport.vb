@@ -355,8 +355,8 @@ Public Class frmReport
             ''sort
             For index As Integer = 1 To 16
                 Try
-                    Dim _sort As String = modGlobal.Preset.BulkTagsValue("Sort" & String.Format("{0:00}", index), "")
-                    .GroupBox1.Controls("qtxtSort" & String.Format("{0:00}", Val(index))).Text = _sort
+                    Dim _sort As String = .GroupBox1.Controls("qtxtSort" & String.Format("{0:00}", Val(index))).Text
+                    Preset.AddBulkTagValue("Sort" & String.Format("{0:00}", index), _sort, False)
                     If _sort.Length > 0 Then
                         Dim _fld As M_FIELD_MASTER
                         For Each kvp In EntryPoint._SortDictionary
@@ -374,12 +374,13 @@ Public Class frmReport
                 End Try
 
             Next
+            Preset.AddBulkTagValue("Break", .qcbBreak.Text, False)
 
             'Accounts ...
             For index As Integer = 1 To 10
                 Try
                     Dim accAdd As String
-                    accAdd = DirectCast(.UcAccountSelection1.Controls("qacct" + String.Format("{0:00}", Val(index))), TELTANORSystem.GUI.Controls.TELTANORAccountClass).FormattedText
+                    accAdd = DirectCast(.UcAccountSelection1.grpAcctSelect.Controls("qacct" + String.Format("{0:00}", Val(index))), TELTANORSystem.GUI.Controls.TELTANORAccountClass).FormattedText
                     Preset.AddBulkTagValue("Acct" & String.Format("{0:00}", index), accAdd, False)
                 Catch ex As Exception
 

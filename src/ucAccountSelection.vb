@@ -98,45 +98,45 @@ Public Class ucAccountSelection
             e.Handled = False
         End If
     End Sub
-    Private Sub btnLookup01_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup01_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup01.Click
         ' This two-digit text must match a Case label in UpdateClipText.
         LookupNumber = "01"
         LaunchAccountLookup()
 
     End Sub
-    Private Sub btnLookup02_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup02_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup02.Click
         LookupNumber = "02"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup03_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup03_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup03.Click
         LookupNumber = "03"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup04_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup04_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup04.Click
         LookupNumber = "04"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup05_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup05_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup05.Click
         LookupNumber = "05"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup06_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup06_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup06.Click
         LookupNumber = "06"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup07_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup07_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup07.Click
         LookupNumber = "07"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup08_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup08_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup08.Click
         LookupNumber = "08"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup09_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup09_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup09.Click
         LookupNumber = "09"
         LaunchAccountLookup()
     End Sub
-    Private Sub btnLookup10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLookup10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup10.Click
         LookupNumber = "10"
         LaunchAccountLookup()
     End Sub

@@ -63,9 +63,17 @@ Namespace TELTANORSystem.TELTANORNetBase
         Public Sub SetUpStatusStrips(ByVal b1 As Boolean, ByVal b2 As Boolean, ByVal b3 As Boolean, ByVal b4 As Boolean, ByVal b5 As Boolean,
             ByVal b6 As Boolean, ByVal b7 As Boolean, ByVal b8 As Boolean, ByVal b9 As Boolean, ByVal mode As TELTANORStatusStripMode, ByVal dataMode As DATA_FORM_MODE)
             Dim strip As New StatusStrip With {.Name = "TELTANORStatusStrip"}
+            Dim user As New ToolStripStatusLabel(), place As New ToolStripStatusLabel()
+            ' A form made before the session began shows the user when it loads.
+            Dim showUser As Action = Sub()
+                                         user.Text = "User: " & TELTANORClass.UserName
+                                         place.Text = "District: " & TELTANORClass.UserDiNo & "  Year: " & TELTANORClass.UserYear
+                                     End Sub
+            showUser()
+            AddHandler _form.Load, Sub() showUser()
             strip.Items.Add(_message)
-            strip.Items.Add(New ToolStripStatusLabel("User: " & TELTANORClass.UserName))
-            strip.Items.Add(New ToolStripStatusLabel("District: " & TELTANORClass.UserDiNo & "  Year: " & TELTANORClass.UserYear))
+            strip.Items.Add(user)
+            strip.Items.Add(place)
             strip.Items.Add(_bar)
             _form.Controls.Add(strip)
         End Sub
@@ -136,7 +144,7 @@ Namespace TELTANORSystem.TELTANORNetBase
         End Function
 
         Public Shared Sub ShowLookUp(Optional ByVal owner As Object = Nothing)
-            _window = New Form With {.Text = "GL Account Lookup", .Width = 460, .Height = 400, .Name = "frmGLLookup"}
+            _window = New Form With {.Text = "GL Account Lookup", .Width = 460, .Height = 400, .Name = "frmGLLookup", .TopMost = True}
             Dim list As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .MultiSelect = False, .Name = "lvwAccounts"}
             list.Columns.Add("Account", 140) : list.Columns.Add("Description", 220) : list.Columns.Add("Status", 60)
             For Each acct As DataRow In ServerStandIn.Instance.Accounts(UserDI, UserYR)
@@ -153,6 +161,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             _window.Controls.Add(list)
             _window.Controls.Add(pick)
             _window.Show()
+            _window.Activate()
         End Sub
     End Class
 

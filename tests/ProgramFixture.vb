@@ -7,20 +7,42 @@ Imports System.Threading
 ''' form on its own STA thread. Every test class of the "Program" collection shares it.
 ''' </summary>
 Public Class ProgramFixture
+    Implements IDisposable
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "ValdeTroTests_" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
         Environment.SetEnvironmentVariable("TELTANOR_DATA", Folder)
         Environment.SetEnvironmentVariable("TELTANOR_OUTPUT", Path.Combine(Folder, "out"))
-        Dim t As New Thread(Sub() ValdeTro.EntryPoint.main(New String() {}))
+        ' EntryPoint's forms must be made on the program's thread, not here: the first control made
+        ' fixes the thread that posted callbacks (a BackgroundWorker's completion) run on. Mono runs
+        ' EntryPoint's initializer when it compiles a method that reads its fields, so only lambdas
+        ' read them here, after the program's thread has run it.
+        Dim initialized As New ManualResetEventSlim()
+        Dim t As New Thread(Sub()
+                                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(ValdeTro.EntryPoint).TypeHandle)
+                                initialized.Set()
+                                ValdeTro.EntryPoint.main(New String() {})
+                            End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.IsBackground = True
         t.Start()
+        initialized.Wait()
+        Dim up As Func(Of Boolean) = Function() ValdeTro.EntryPoint._mainForm.IsHandleCreated AndAlso UI.Run(Function() ValdeTro.EntryPoint._mainForm.Visible AndAlso ValdeTro.EntryPoint._mainForm.treeMain.Nodes.Count > 0)
         Dim until As Date = Now.AddSeconds(60)
-        Do Until ValdeTro.EntryPoint._mainForm.IsHandleCreated AndAlso UI.Run(Function() ValdeTro.EntryPoint._mainForm.Visible AndAlso ValdeTro.EntryPoint._mainForm.treeMain.Nodes.Count > 0)
+        Do Until up()
             If Now > until Then Throw New TimeoutException("The main window did not come up.")
             Thread.Sleep(100)
         Loop
+    End Sub
+
+    ''' <summary>Disposes the main window's status-bar progress bar when the tests are done: once shown, its
+    ''' finalizer throws under Mono as the test domain unloads, and the run's summary is lost.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Run(Sub()
+                   For Each bar As ToolStripProgressBar In ValdeTro.EntryPoint._mainForm.Controls.OfType(Of StatusStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripProgressBar)()).ToList()
+                       bar.Dispose()
+                   Next
+               End Sub)
     End Sub
 End Class
 
