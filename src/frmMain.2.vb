@@ -230,6 +230,10 @@ Partial Public Class frmMain
         Me.Close()
     End Sub
 
+    Private Sub mnuClearSettings_Click(sender As Object, e As EventArgs) Handles mnuClearSettings.Click
+        ClearSettingsOnExit = True
+    End Sub
+
     Private Sub mnuShowStatus_Click(sender As Object, e As EventArgs) Handles mnuShowStatus.Click
         TELTANORSystem.TELTANORNetBase.TELTANORGlobal.ShowStatus()
     End Sub

@@ -192,6 +192,17 @@ Public Class MainMenuTests
             data = SavedSettings(folder)
             Assert.Equal(saved, keys.Select(Function(k) Setting(data, k).Value).ToArray())
             Assert.Equal(tree, Setting(data, "MainFormTreeWidth").Value)
+
+            ' Third run: File > Clear Settings on Exit, then Exit: the user's settings are gone, the next start has the defaults.
+            program = StartProgram(folder, window)
+            Xdo("windowfocus " & window & " key alt+f Down Down Return")
+            ExitWithF12(program, window)
+            Assert.Empty(SavedSettings(folder).Root.Elements("Setting").Where(Function(s) s.Element("UserName").Value = "jsmith"))
+            program = StartProgram(folder, window)
+            Assert.Contains("X=0" & vbLf & "Y=0" & vbLf, Xdo("getwindowgeometry --shell " & window))
+            ExitWithF12(program, window)
+            data = SavedSettings(folder)
+            Assert.Equal({"0", "0", "1041", "626", "319"}, keys.Concat({"MainFormTreeWidth"}).Select(Function(k) Setting(data, k).Value).ToArray())
         Finally
             If program IsNot Nothing AndAlso Not program.HasExited Then program.Kill()
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
