@@ -240,11 +240,11 @@ Module EntryPoint
         'We have masterfiles, start the app 
 
         Try
-            ' Appending "00" and taking two characters always yields two characters. For example,
-            ' "07" stays "07", "7" becomes "70", and an empty value becomes "00". If no district
-            ' matches, _AcctDist becomes Nothing. If the call throws, _AcctDist keeps the empty
-            ' DISTRICT it started with.
-            _AcctDist = ReturnGLDSYSDistrictMF(Left(TELTANORClass.UserDiNo & "00", 2), Left(TELTANORClass.UserYear & "00", 2))
+            ' Prefixing "00" and taking the last two characters always yields two characters. For
+            ' example, "07" stays "07", "7" becomes "07", and an empty value becomes "00". If no
+            ' district matches, _AcctDist becomes Nothing. If the call throws, _AcctDist keeps the
+            ' empty DISTRICT it started with.
+            _AcctDist = ReturnGLDSYSDistrictMF(Right("00" & TELTANORClass.UserDiNo, 2), Right("00" & TELTANORClass.UserYear, 2))
         Catch ex As Exception
 
         End Try
@@ -419,7 +419,7 @@ Module EntryPoint
 
 
         '1st master file
-        Dim intTotalMasterFileCountINITIAL As Integer = 1
+        Dim intTotalMasterFileCountINITIAL As Integer = 2
         Dim intMasterFileCountSoFar As Integer = 0
         Dim percent As Integer = 0
         Dim MyMasterFileDictionary As New Dictionary(Of String, Object)

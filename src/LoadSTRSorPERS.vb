@@ -116,9 +116,9 @@ Public Class LoadSTRSorPERS
         ' Slots whose flag character lies beyond the record are skipped, and their names are left
         ' as they were.
         If (n + 10) < strRecords(0).Length Then
-          ' The server's padded name replaces the local one, and this name is what SubmitInfo
-          ' later sends.
-          _CheckPayrollFileParms.FileName(tmpi) = strRecords(0).ToString.Substring(n, 10)
+          ' The server's name, without its trailing spaces, replaces the local one, and this name
+          ' is what SubmitInfo later sends. A blank slot stays empty and is not sent.
+          _CheckPayrollFileParms.FileName(tmpi) = RTrim(strRecords(0).ToString.Substring(n, 10))
           If RTrim(strRecords(0).ToString.Substring(n, 10)).Length > 0 Then
             ' A named file flagged other than "Y" fails the whole check. AllBlank turns True once
             ' any named file is flagged "Y".
@@ -197,11 +197,10 @@ Public Class LoadSTRSorPERS
   End Sub
 
   ''' <summary>
-  ''' Cuts each string into pieces of L characters and returns Nothing if there are no pieces. CInt
-  ''' rounds the piece count to the nearest integer, with halves going to even. For L = 80, a
-  ''' 250-character string gives 3 pieces and its last 10 characters are dropped. A 300-character
-  ''' string gives 4 pieces, and the last one is 60 characters. With L = 0 and a non-empty string,
-  ''' the division is infinite and CInt throws.
+  ''' Cuts each string into pieces of L characters and returns Nothing if there are no pieces. The
+  ''' piece count is rounded up, so a partial tail is kept. For L = 80, a 250-character string gives
+  ''' 4 pieces, and the last one is 10 characters. With L = 0 and a non-empty string, the division
+  ''' is infinite and CInt throws.
   ''' </summary>
   Private Function SplitRecords(ByVal A() As String, ByVal L As Integer) As String()
 
@@ -212,7 +211,7 @@ Public Class LoadSTRSorPERS
     RCount = 0
     For tmpi = LBound(A) To UBound(A)
       Dim tmpj As Integer = 1
-      For y As Integer = 0 To CInt(A(tmpi).Length / L) - 1
+      For y As Integer = 0 To CInt(Math.Ceiling(A(tmpi).Length / L)) - 1
         RCount += 1
         ReDim Preserve B(0 To RCount - 1)
         Dim dummy As String = Mid(A(tmpi), tmpj, L)

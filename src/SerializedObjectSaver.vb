@@ -85,8 +85,7 @@ Public Class SerializedObjectSaver
     End Function
 
     ''' <summary>
-    ''' This overload uses "QFINANCE" for the key and settings app ids, while the task info stays
-    ''' "GLD".
+    ''' This overload reads what the user-id SaveSerializedObject wrote, under the same "GLD" app id.
     ''' </summary>
     Public Function RetrieveSerializedObject(userID As String, theKey As String, noOfBytes As Integer) As String
         Dim RD As New D_SETTINGS
@@ -100,11 +99,11 @@ Public Class SerializedObjectSaver
         _SCB.SuppressStatus = True    'redundant parameter set 'make sure
         RD.UserId = userID
         RD.KeyUserId = userID
-        RD.KeyAppId = "QFINANCE"
+        RD.KeyAppId = "GLD"
         RD.KeyModId = "MPE"
         RD.KeySection = theKey
         RD.KeyKey = theKey
-        RD.SeAppId = "QFINANCE"
+        RD.SeAppId = "GLD"
         RD.SeModId = "MPE"
         RD.SeSection = theKey
         RD.SeUserId = userID

@@ -271,8 +271,8 @@ Public Class ValidateAccount
                 If _booValidAcctClass Then
                     Return ""
                 Else
-                    ' Only replies whose status is not 4 refresh intAcctStat and intFieldErr, so
-                    ' after a status 4 reply they still hold earlier values.
+                    ' Every reply refreshes intAcctStat and intFieldErr, so they hold this call's
+                    ' values.
                     Select Case intAcctStat
                         Case -1
                             _ValidAccount = False
@@ -481,7 +481,7 @@ Public Class ValidateAccount
                     Case "02"
                         'GLD
                         _IsProcessing = True
-                        ' Status 4 marks the account invalid without reading strInfo.
+                        ' Status 4 marks the account invalid and reads the error codes from strInfo.
                         If CLng(MH.strStatus) = 4 Then
                             'INVALID ACCOUNTS
                             '-4  Resulting In Invalid Account Field Id  ([FIELD ID])
@@ -490,6 +490,8 @@ Public Class ValidateAccount
                             '-1  Resulting In Account Not On File       ([FIELD ID])
 
                             _booValidAcctClass = False
+                            intFieldErr = Val(Left(strInfo, 9))
+                            intAcctStat = Val(Mid(strInfo, 10, 11))
                         Else
                             ' strInfo holds the field error in characters 1-9, the account status
                             ' in 10-20 and the returned account in 21-66. CInt throws if either

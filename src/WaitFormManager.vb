@@ -12,11 +12,12 @@ Public Class WaitFormManager
     Private Shared T As Threading.Thread
 
     ''' <summary>
-    ''' Showing waits for RunWorkerCompleted, and RunWorkerAsync throws if the worker is still busy.
+    ''' The form is shown and painted at once, so it is on screen while the caller works on the UI
+    ''' thread.
     ''' </summary>
     Friend Shared Sub ShowWaitForm(ByVal theMessage As String)
-        frmWait.WaitMessage = theMessage
-        BW.RunWorkerAsync()
+        _waitForm.WaitMessage = theMessage
+        ShowtheForm()
     End Sub
 
     Friend Shared Sub CloseWaitForm()
@@ -25,6 +26,7 @@ Public Class WaitFormManager
 
     Private Shared Sub ShowtheForm()
         _waitForm.Show()
+        _waitForm.Refresh()
     End Sub
 
     Private Shared Sub BW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted

@@ -112,8 +112,8 @@ Partial Public Class frmMain
 
     End Sub
     ''' <summary>
-    ''' The caption is rebuilt on every paint. If the district lookup fails, a second format is
-    ''' tried, and as a last resort the caption shows the district number with "NO NAME".
+    ''' The caption is rebuilt on every paint. If the district lookup fails, the session's district
+    ''' name is used, and as a last resort the caption shows the district number with "NO NAME".
     ''' </summary>
     Private Sub frmMain_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
         Try
@@ -124,7 +124,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             Try
                 Me.SetupFormCaption(TELTANORGlobal.ApplicationFriendlyName,
-                                    CType(_DistrictsDictionary.Item(TELTANORClass.UserDiNo), TELTANORSystem.Databases.GLDSYS.DISTRICT).Name & " - " & TELTANORClass.UserDiName,
+                                    TELTANORClass.UserDiNo & " - " & TELTANORClass.UserDiName,
                                     "TELTANOR/OASIS")
 
             Catch oex As Exception
@@ -150,7 +150,7 @@ Partial Public Class frmMain
             If CStr(e.Node.Parent.Tag).Contains("M") = True Then
                 e.Cancel = True
                 Return
-            ElseIf CStr(e.Node.Tag).Contains("M") = True Then
+            ElseIf e.Node.Tag IsNot Nothing AndAlso CStr(e.Node.Tag).Contains("M") = True Then
                 e.Cancel = True
                 Return
             End If
@@ -278,6 +278,7 @@ Partial Public Class frmMain
         'this handles the processing for both toolbar and menu strip items
         If _CommandBusy = True Then Exit Sub
         _CommandBusy = True
+        Try
         CheckSelection() ' checks if some row has been selected in the search results
         ' Toolbar buttons pass their Text, and menu items pass sender.ToString, which for a
         ' ToolStripMenuItem is its Text. Each Case must therefore match the exact caption,
@@ -317,7 +318,10 @@ Partial Public Class frmMain
         ' set, so clicks made during a long command reach CommandCentral and are dropped
         ' rather than run afterwards.
         System.Windows.Forms.Application.DoEvents()
-        _CommandBusy = False
+        Finally
+            ' Reset even when a command throws, or every later command would be dropped.
+            _CommandBusy = False
+        End Try
     End Sub
 
     Private Sub cmdPrintScreen()

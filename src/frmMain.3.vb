@@ -690,7 +690,7 @@ Partial Public Class frmMain
         End If
 
         For ctr As Integer = 0 To count - 1
-            If (ctr + startIdx) < (UBound(theLinks) - 1) Then
+            If (ctr + startIdx) <= UBound(theLinks) Then
                 sb.Append(Trim(theLinks(ctr + startIdx).MasterFileID))
                 sb.Append("|")
             End If

@@ -476,7 +476,7 @@ Partial Public Class frmMain
 
         treeMain.Nodes.Clear()
 
-        If Not _LinkNodes Is Nothing Then
+        If Not linkNodes Is Nothing Then
 
             Dim C1Only As New ArrayList
             Dim C1C2Only As New ArrayList
@@ -486,7 +486,7 @@ Partial Public Class frmMain
 
                 ' The level is set by the deepest category that is not blank: C1 only, C1 and C2,
                 ' or all three.
-                For Each link As LinkNode In _LinkNodes  '.separate nodes based on category levels
+                For Each link As LinkNode In linkNodes  '.separate nodes based on category levels
 
                     If Trim(link.Category_2).Length = 0 AndAlso Trim(link.Category_3).Length = 0 Then
 

@@ -379,21 +379,22 @@ Partial Public Class frmMain
             psp.Acctclass = Trim(UcPESearch1.qacctAccount.ClipText.TrimEnd)
             psp.Type = Trim(UcPESearch1.qcbType.Text.TrimEnd)
             psp.Source = Trim(UcPESearch1.qcbSource.Text.TrimEnd)
-            ' Each date is sent as eight characters, year then month then day. An empty or
-            ' unparsable field becomes eight spaces, so the field has the same width either way.
+            ' Each date is sent as eight characters, year then month then day, taken from the
+            ' picker's date, so every locale sends the same. An empty field becomes eight spaces, so
+            ' the field has the same width either way.
             ' The same rule applies to the actual and audit ranges below.
-            If IsDate(Trim(UcPESearch1.qdatFrom.ValueOnScreen)) Then psp.DateFrom = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatFrom.ValueOnScreen), Date)) Else psp.DateFrom = "        "
-            If IsDate(Trim(UcPESearch1.qdatTo.ValueOnScreen)) Then psp.DateTo = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatTo.ValueOnScreen), Date)) Else psp.DateTo = "        "
+            If Trim(UcPESearch1.qdatFrom.ValueOnScreen) <> "" Then psp.DateFrom = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatFrom.DateOnScreen) Else psp.DateFrom = "        "
+            If Trim(UcPESearch1.qdatTo.ValueOnScreen) <> "" Then psp.DateTo = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatTo.DateOnScreen) Else psp.DateTo = "        "
             psp.Desc = Trim(UcPESearch1.qtbDesc.Text.TrimEnd)
             ' Liability is "Y" only when the box is fully checked. Unchecked and indeterminate
             ' both send "N".
             psp.Liability = "N"
             If UcPESearch1.qcbLiability.CheckState = System.Windows.Forms.CheckState.Checked Then psp.Liability = "Y"
             psp.PostingCtl = Trim(UcPESearch1.qtbPostingCtl.Text.TrimEnd)
-            If IsDate(Trim(UcPESearch1.qdatActualFrom.ValueOnScreen)) Then psp.DateActualFrom = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatActualFrom.ValueOnScreen), Date)) Else psp.DateActualFrom = "        "
-            If IsDate(Trim(UcPESearch1.qdatActualTo.ValueOnScreen)) Then psp.DateActualTo = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatActualTo.ValueOnScreen), Date)) Else psp.DateActualTo = "        "
-            If IsDate(Trim(UcPESearch1.qdatAuditFrom.ValueOnScreen)) Then psp.AuditDateFrom = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatAuditFrom.ValueOnScreen), Date)) Else psp.AuditDateFrom = "        "
-            If IsDate(Trim(UcPESearch1.qdatAuditTo.ValueOnScreen)) Then psp.AuditDateTo = String.Format("{0:yyyyMMdd}", CType(Trim(UcPESearch1.qdatAuditTo.ValueOnScreen), Date)) Else psp.AuditDateTo = "        "
+            If Trim(UcPESearch1.qdatActualFrom.ValueOnScreen) <> "" Then psp.DateActualFrom = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatActualFrom.DateOnScreen) Else psp.DateActualFrom = "        "
+            If Trim(UcPESearch1.qdatActualTo.ValueOnScreen) <> "" Then psp.DateActualTo = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatActualTo.DateOnScreen) Else psp.DateActualTo = "        "
+            If Trim(UcPESearch1.qdatAuditFrom.ValueOnScreen) <> "" Then psp.AuditDateFrom = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatAuditFrom.DateOnScreen) Else psp.AuditDateFrom = "        "
+            If Trim(UcPESearch1.qdatAuditTo.ValueOnScreen) <> "" Then psp.AuditDateTo = String.Format("{0:yyyyMMdd}", UcPESearch1.qdatAuditTo.DateOnScreen) Else psp.AuditDateTo = "        "
             psp.AuditID = Trim(UcPESearch1.qtbAuditID.Text.TrimEnd)
             EntryPoint._PayrollEnc.SearchParms = psp
 
@@ -472,7 +473,7 @@ Partial Public Class frmMain
                     End If
                 End If
             Else
-                If Not IsDate(UcPESearch1.qdatAuditTo.Value) Then
+                If IsDate(UcPESearch1.qdatAuditTo.Value) Then
                     MsgBox("A To date was specified for the Audit Date Range without specifying a From date.", MsgBoxStyle.Exclamation, TELTANORSystem.TELTANORNetBase.TELTANORGlobal.ApplicationFriendlyName)
                     bInvalidField = True
                 End If

@@ -387,6 +387,7 @@ Friend Class frmPE0010Data
         'Reset Dirty Flag
         _DirtyFields = False
         _DirtyGrid = False
+        _IsDoingAdd = False
 
         RemoveHandler _ProcessPE0010.NotifyRecordAdded, AddressOf FinishedAdd
         FormHolding(False)
@@ -618,7 +619,7 @@ Friend Class frmPE0010Data
         'Apply Height, Width, Top, Left
 
         Me.Height = CInt(TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingValue("GENERAL", "frmPE0010-HEIGHT".ToUpper, CStr(600)))
-        If Me.Height < 4000 Then Me.Height = 600
+        If Me.Height < 600 Then Me.Height = 600
         qgrdTransactions.Visible = True
 
         Me.Width = CInt(TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingValue("GENERAL", "frmPE0010-WIDTH".ToUpper, CStr(889)))

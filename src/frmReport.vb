@@ -246,6 +246,7 @@ Public Class frmReport
             Case "03"
 
                 RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 MessageBox.Show("Job Submission Successful " + strInfo, "Launch Job")
                 If EntryPoint._MySocketProxy.ServerDataType = "QDBI" Then
                     DisplayMsg("Last Job " + strInfo)
@@ -260,6 +261,7 @@ Public Class frmReport
 
             Case "04"
                 RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 MessageBox.Show(strInfo, "Launch Job")
                 _IsProcessing = False
                 _IsSearching = False
@@ -275,7 +277,7 @@ Public Class frmReport
             Dim n As Double
             ' MPE records are 72 characters with no rounding up. For example, a 144-character
             ' reply gives two records.
-            n = strInfo.Length / 72
+            n = strInfo.Length \ 72
             ReDim Preserve holdJobScript(n + intJobScriptEntries)
 
             For _count = 1 To n
@@ -290,7 +292,7 @@ Public Class frmReport
             Dim n As Double
             ' Non-MPE records are 128 characters, and a partial tail counts as one more record.
             ' For example, a 300-character reply gives records of 128, 128 and 44 characters.
-            n = strInfo.Length / 128
+            n = strInfo.Length \ 128
             If strInfo.Length Mod 128 <> 0 Then
                 n += 1
             End If
@@ -353,6 +355,11 @@ Public Class frmReport
             Preset.AddBulkTagValue("SortBy", .qcboSortBy.SelectedIndex.ToString, False)
 
             ''sort
+            ' The break list is rebuilt from the sort boxes below, keeping the chosen break.
+            strBreak = .qcbBreak.Text
+            .qcbBreak.Clear()
+            .qcbBreak.AddItem("* None", "  ")
+            .qcbBreak.SelectedIndex = 0
             For index As Integer = 1 To 16
                 Try
                     Dim _sort As String = .GroupBox1.Controls("qtxtSort" & String.Format("{0:00}", Val(index))).Text

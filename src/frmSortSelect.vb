@@ -66,6 +66,7 @@ Public Class frmSortSelect
         If Trim(_ReportTitle) = "" Then
             MsgBox("Report name not set!  Closing SortSelect form.", MsgBoxStyle.Critical, "TELTANORNetReportsFin Developer Message")
             Me.Close()
+            Exit Sub
         End If
 
 

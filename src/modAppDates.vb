@@ -24,6 +24,7 @@ Module modAppDates
   Friend Sub GetAppDates()
 
     AddHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessGetAppDateCommand
+    AddHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleAppDateTimeout
     booServerResponse = False
     Dim strSendString As String = TELTANORClass.UserYear
     With EntryPoint._MySocketProxy
@@ -34,22 +35,24 @@ Module modAppDates
     If ServerResponse(booServerResponse) Then
 
       RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessGetAppDateCommand
+      RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleAppDateTimeout
       If booValidRecord Then
         ' The reply layout is: characters 0-1 hold the fiscal-year number, 2-9 the app date, 10-17
         ' the year start and 18-25 the year end, each date as year, month, day. Mid is 1-based, so
-        ' Mid(s, 15, 2) is Substring(14, 2). Any field that fails its check keeps its earlier
-        ' value. A reply shorter than 26 characters makes Substring throw.
+        ' Mid(s, 15, 2) is Substring(14, 2). Each date is read as yyyy-MM-dd, which every locale
+        ' reads alike. Any field that fails its check keeps its earlier value. A reply shorter
+        ' than 26 characters makes Substring throw.
         If IsNumeric(strRetMsg.Substring(0, 2)) Then
           APPDateCurFY.fy_no = CInt(strRetMsg.Substring(0, 2))
         End If
-        If IsDate(strRetMsg.Substring(6, 2) & "/" & strRetMsg.Substring(8, 2) & "/" & strRetMsg.Substring(2, 4)) Then
-          APPDateCurFY.App_date = strRetMsg.Substring(6, 2) & "/" & strRetMsg.Substring(8, 2) & "/" & strRetMsg.Substring(2, 4)
+        If IsDate(strRetMsg.Substring(2, 4) & "-" & strRetMsg.Substring(6, 2) & "-" & strRetMsg.Substring(8, 2)) Then
+          APPDateCurFY.App_date = strRetMsg.Substring(2, 4) & "-" & strRetMsg.Substring(6, 2) & "-" & strRetMsg.Substring(8, 2)
         End If
-        If IsDate(Mid(strRetMsg, 15, 2) & "/" & Mid(strRetMsg, 17, 2) & "/" & Mid(strRetMsg, 11, 4)) Then
-          APPDateCurFY.fy_date_beg = strRetMsg.Substring(14, 2) & "/" & strRetMsg.Substring(16, 2) & "/" & strRetMsg.Substring(10, 4)
+        If IsDate(Mid(strRetMsg, 11, 4) & "-" & Mid(strRetMsg, 15, 2) & "-" & Mid(strRetMsg, 17, 2)) Then
+          APPDateCurFY.fy_date_beg = strRetMsg.Substring(10, 4) & "-" & strRetMsg.Substring(14, 2) & "-" & strRetMsg.Substring(16, 2)
         End If
-        If IsDate(Mid(strRetMsg, 23, 2) & "/" & Mid(strRetMsg, 25, 2) & "/" & Mid(strRetMsg, 19, 4)) Then
-          APPDateCurFY.fy_date_end = strRetMsg.Substring(22, 2) & "/" & strRetMsg.Substring(24, 2) & "/" & strRetMsg.Substring(18, 4)
+        If IsDate(Mid(strRetMsg, 19, 4) & "-" & Mid(strRetMsg, 23, 2) & "-" & Mid(strRetMsg, 25, 2)) Then
+          APPDateCurFY.fy_date_end = strRetMsg.Substring(18, 4) & "-" & strRetMsg.Substring(22, 2) & "-" & strRetMsg.Substring(24, 2)
         End If
       End If
 
@@ -89,8 +92,17 @@ Module modAppDates
   End Sub
 
   ''' <summary>
+  ''' A server timeout ends the wait with no valid record, so the dates keep their earlier values.
+  ''' </summary>
+  Private Sub HandleAppDateTimeout(ByVal sender As Object)
+    booValidRecord = False
+    booServerResponse = True
+  End Sub
+
+  ''' <summary>
   ''' BooToCheckFor is passed by reference, so changes made by the handler are seen inside the loop.
-  ''' The loop has no timeout, and True is the only possible result.
+  ''' The loop has no timeout of its own; a reply or a server timeout ends it, and True is the only
+  ''' possible result.
   ''' </summary>
   Friend Function ServerResponse(ByRef BooToCheckFor As Boolean) As Boolean
     'this function waits for a response from the server, and returns true

@@ -64,13 +64,13 @@ Public Class ucPE0010
             'Dates -- (10) each
             Dim tempDate As String
             tempDate = GetFixedLengthString(Format(EntryPoint._ReportForm.PE0010.qdatFromDate.DateOnScreen.Date, "MM/dd/yyyy"), 10, " "c, True)
-            If tempDate.Trim = "12311899" Then
+            If tempDate.Trim = "12/31/1899" Then
                 .Append(Space(10))
             Else
                 .Append(tempDate)
             End If
             tempDate = GetFixedLengthString(Format(EntryPoint._ReportForm.PE0010.qdatToDate.DateOnScreen.Date, "MM/dd/yyyy"), 10, " "c, True)
-            If tempDate.Trim = "12311899" Then
+            If tempDate.Trim = "12/31/1899" Then
                 .Append(Space(10))
             Else
                 .Append(tempDate)

@@ -64,6 +64,8 @@ Public Class AddTests
 
         Post(Sub() f.tsbSave.PerformClick())
         Assert.Equal("Add was successful.", AnswerMessage())
+        ' Validating after the save only validates; the batch is not posted a second time.
+        Assert.Equal("Validation was successful.", Validate(f))
         CloseForm(f, False)
 
         Dim main As frmMain = EntryPoint._mainForm

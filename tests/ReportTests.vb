@@ -171,8 +171,9 @@ Public Class ReportTests
             pe.qtxtSort01.Text, pe.qtxtSort02.Text, pe.qtxtSort03.Text, pe.qcbBreak.Text, Account(form, 1).ClipText, Account(form, 2).ClipText, Account(form, 10).ClipText}
         Assert.Equal({"Preset run", "2 - Date Entered", "2 - Date Entered", "08/03/2026", "05/28/2027", "FN", "LC", "", "LC - Location", "", "10320030000001", "10100010000001"}, Run(saved))
 
+        Run(Sub() form.SavePresetsToolStripMenuItem.PerformClick())
+        Assert.Equal({"* None", "FN - Function", "LC - Location"}, Run(Function() pe.qcbBreak.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()))
         Run(Sub()
-                form.SavePresetsToolStripMenuItem.PerformClick()
                 form.ClearScreenToolStripMenuItem.PerformClick()
                 pe.qcboExtractBy.SelectedIndex = 0
                 pe.qdatFromDate.Value = #9/9/2026#

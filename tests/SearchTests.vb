@@ -67,6 +67,14 @@ Public Class SearchTests
                 panel.qdatTo.Value = #7/12/2026#
             End Sub)
         Assert.Equal({"July benefits"}, Search())
+        ' The same dates find the same rows under a locale that writes the day first.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Assert.Equal({"July benefits"}, Search())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Run(Sub()
                 panel.ClearDates()
                 panel.qacctAccount.Text = "??????100"

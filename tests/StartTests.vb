@@ -25,6 +25,19 @@ Public Class StartTests
         Dim texts As List(Of String) = NodeTexts()
         Assert.Contains("Manual Payroll Encumbering Maintenance", texts)
         Assert.Contains("Manual Payroll Encumbering Report", texts)
+
+        ' The fiscal year's dates are read alike under a locale that writes the day first.
+        Dim fiscalYear As Date() = Run(Function()
+                                           Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                                           Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                                           Try
+                                               modAppDates.GetAppDates()
+                                           Finally
+                                               Threading.Thread.CurrentThread.CurrentCulture = culture
+                                           End Try
+                                           Return {modAppDates.APPDateCurFY.App_date, modAppDates.APPDateCurFY.fy_date_beg, modAppDates.APPDateCurFY.fy_date_end}
+                                       End Function)
+        Assert.Equal({#12/1/2026#, #7/1/2026#, #6/30/2027#}, fiscalYear)
     End Sub
 
     <Fact>
