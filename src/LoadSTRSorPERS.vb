@@ -118,11 +118,11 @@ Public Class LoadSTRSorPERS
         If (n + 10) < strRecords(0).Length Then
           ' The server's name, without its trailing spaces, replaces the local one, and this name
           ' is what SubmitInfo later sends. A blank slot stays empty and is not sent.
-          _CheckPayrollFileParms.FileName(tmpi) = RTrim(strRecords(0).ToString.Substring(n, 10))
-          If RTrim(strRecords(0).ToString.Substring(n, 10)).Length > 0 Then
+          _CheckPayrollFileParms.FileName(tmpi) = RTrim(strRecords(0).Substring(n, 10))
+          If RTrim(strRecords(0).Substring(n, 10)).Length > 0 Then
             ' A named file flagged other than "Y" fails the whole check. AllBlank turns True once
             ' any named file is flagged "Y".
-            If strRecords(0).ToString.Substring(n + 10, 1) = "Y" Then
+            If strRecords(0).Substring(n + 10, 1) = "Y" Then
               AllBlank = True
             Else
               _FilesOK = False
@@ -506,16 +506,16 @@ Public Class LoadSTRSorPERS
             sb.Append("N")
             Dim FileCount As Integer = 0
             For X As Integer = 0 To 49
-              If Me(X).ToString.Length > 0 Then FileCount += 1
+              If Me(X).Length > 0 Then FileCount += 1
             Next X
 
             For X As Integer = 0 To 49
-              If Me(X).ToString.Length > 0 Then
+              If Me(X).Length > 0 Then
                 ' Names are cut or padded to 6 characters for an MPE server and 10 otherwise.
                 If EntryPoint._MySocketProxy.ServerDataType.Trim = "MPE" Then
-                  sb.Append(Left(Me(X).ToString.PadRight(6), 6))
+                  sb.Append(Left(Me(X).PadRight(6), 6))
                 Else
-                  sb.Append(Left(Me(X).ToString.PadRight(10), 10))
+                  sb.Append(Left(Me(X).PadRight(10), 10))
                 End If
               End If
             Next X
@@ -545,15 +545,15 @@ Public Class LoadSTRSorPERS
 
             Dim FileCount As Integer = 0
             For X As Integer = 0 To 49
-              If Me(X).ToString.Length > 0 Then FileCount += 1
+              If Me(X).Length > 0 Then FileCount += 1
             Next X
 
             For X As Integer = 0 To 49
-              If Me(X).ToString.Length > 0 Then
+              If Me(X).Length > 0 Then
                 If EntryPoint._MySocketProxy.ServerDataType.Trim = "MPE" Then
-                  sb.Append(Left(Me(X).ToString.PadRight(6), 6))
+                  sb.Append(Left(Me(X).PadRight(6), 6))
                 Else
-                  sb.Append(Left(Me(X).ToString.PadRight(10), 10))
+                  sb.Append(Left(Me(X).PadRight(10), 10))
                 End If
               End If
             Next X
@@ -580,14 +580,14 @@ Public Class LoadSTRSorPERS
         Dim FileCount As Integer = 0
         Dim X As Integer
         For X = 0 To 49
-          If Me(X).ToString.Length > 0 Then FileCount += 1
+          If Me(X).Length > 0 Then FileCount += 1
         Next X
 
         sb.Append(Microsoft.VisualBasic.Right("00" & String.Format("{0:00}", FileCount), 2))
         For X = 0 To 49
-          If Me(X).ToString.Length > 0 Then
-            sb.Append(Me(X).ToString.PadRight(10))
-            sb.Append(Me.FileStatus(X).ToString.PadRight(1))
+          If Me(X).Length > 0 Then
+            sb.Append(Me(X).PadRight(10))
+            sb.Append(Me.FileStatus(X).PadRight(1))
           End If
         Next X
         Return sb.ToString.PadRight(572)

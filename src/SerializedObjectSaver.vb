@@ -205,14 +205,14 @@ Public Class SerializedObjectSaver
             myRecord = s
             SCI = New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "02", "Y", myRecord)
             ' Each chunk reports its own length, so a shorter final chunk carries its real size.
-            SCI.RecordSize = CoreRoutines.GetFixedLengthString(CStr(s.Length).ToString, 4, , False)
+            SCI.RecordSize = CoreRoutines.GetFixedLengthString(CStr(s.Length), 4, , False)
             _searchSocketProxy.SendCommand(SCI)
         Next
 
         _IsSearching = True
         myRecord = ""
         ' The terminator carries an empty record, so its RecordSize is built from length 0.
-        _searchSocketProxy.SendCommand(New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "03", "Y", myRecord) With {.RecordSize = CoreRoutines.GetFixedLengthString(CStr(myRecord.Length).ToString, 4, , False)})
+        _searchSocketProxy.SendCommand(New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "03", "Y", myRecord) With {.RecordSize = CoreRoutines.GetFixedLengthString(CStr(myRecord.Length), 4, , False)})
 
         Do While _IsSearching
             Application.DoEvents()
@@ -255,13 +255,13 @@ Public Class SerializedObjectSaver
         For Each s As String In arrmyString
             myRecord = s
             SCI = New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "02", "Y", myRecord)
-            SCI.RecordSize = CoreRoutines.GetFixedLengthString(CStr(s.Length).ToString, 4, , False)
+            SCI.RecordSize = CoreRoutines.GetFixedLengthString(CStr(s.Length), 4, , False)
             _searchSocketProxy.SendCommand(SCI)
         Next
 
         _IsSearching = True
         myRecord = ""
-        _searchSocketProxy.SendCommand(New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "03", "Y", myRecord) With {.RecordSize = CoreRoutines.GetFixedLengthString(CStr(myRecord.Length).ToString, 4, , False)})
+        _searchSocketProxy.SendCommand(New ServerCommandInfo(_searchSocketProxy.TaskInfo, "08", "02", "03", "Y", myRecord) With {.RecordSize = CoreRoutines.GetFixedLengthString(CStr(myRecord.Length), 4, , False)})
 
         Do While _IsSearching
             Application.DoEvents()

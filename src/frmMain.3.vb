@@ -542,7 +542,7 @@ Partial Public Class frmMain
         ' checked to be numeric and is not compared with the array length.
         If IsNumeric(SettingsSTRSFormColCount) AndAlso SettingsSTRSFormColWidths IsNot Nothing Then
             For ictr As Integer = 0 To SettingsSTRSFormColWidths.Length - 1
-                TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "STRSFormColWidths" & Format(CInt(ictr), ""), SettingsSTRSFormColWidths(ictr), "STRSFormColWidths" & Format(CInt(ictr), ""), False)
+                TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "STRSFormColWidths" & Format(ictr, ""), SettingsSTRSFormColWidths(ictr), "STRSFormColWidths" & Format(ictr, ""), False)
             Next
         End If
 
@@ -559,7 +559,7 @@ Partial Public Class frmMain
         ' The keys follow the same per-index pattern, PERSFormColWidths0 upward.
         If IsNumeric(SettingsPERSFormColCount) AndAlso SettingsPERSFormColWidths IsNot Nothing Then
             For ictr As Integer = 0 To SettingsPERSFormColWidths.Length - 1
-                TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "PERSFormColWidths" & Format(CInt(ictr), ""), SettingsPERSFormColWidths(ictr), "PERSFormColWidths" & Format(CInt(ictr), ""), False)
+                TELTANORNetBase.QSSXDSProxy.AddSettingsUpdate("GENERAL", "PERSFormColWidths" & Format(ictr, ""), SettingsPERSFormColWidths(ictr), "PERSFormColWidths" & Format(ictr, ""), False)
             Next
         End If
 

@@ -642,7 +642,7 @@ Partial Public Class frmMain
             If Ctl.Enabled = onhold Then
                 Try
 
-                    Ctl.Enabled = CBool(Not onhold)
+                    Ctl.Enabled = Not onhold
 
                 Catch
                     'continue if the control was not found

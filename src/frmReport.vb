@@ -369,8 +369,8 @@ Public Class frmReport
                         For Each kvp In EntryPoint._SortDictionary
                             _fld = CType(kvp.Value, M_FIELD_MASTER)
                             If _fld.FieldMnemonic = _sort Then
-                                Me.PE0010.qcbBreak.AddItem(_fld.FieldMnemonic.ToString.PadRight(2, " ") + " - " + _fld.FieldName, _fld.FieldMnemonic.ToString.PadRight(2, " "))
-                                If strBreak = CType(kvp.Value, M_FIELD_MASTER).FieldMnemonic.ToString.PadRight(2, " ") + " - " + CType(kvp.Value, M_FIELD_MASTER).FieldName Then
+                                Me.PE0010.qcbBreak.AddItem(_fld.FieldMnemonic.PadRight(2, " ") + " - " + _fld.FieldName, _fld.FieldMnemonic.PadRight(2, " "))
+                                If strBreak = CType(kvp.Value, M_FIELD_MASTER).FieldMnemonic.PadRight(2, " ") + " - " + CType(kvp.Value, M_FIELD_MASTER).FieldName Then
                                     Me.PE0010.qcbBreak.SelectedIndex = Me.PE0010.qcbBreak.FindStringExact(strBreak)
                                 End If
                             End If
@@ -465,8 +465,8 @@ Public Class frmReport
                                     ' Item text is the mnemonic padded to 2 characters, then " - "
                                     ' and the field name. For example, mnemonic "A" with name
                                     ' "Account" gives "A  - Account" with value "A ".
-                                    Me.PE0010.qcbBreak.AddItem(_fld.FieldMnemonic.ToString.PadRight(2, " ") + " - " + _fld.FieldName, _fld.FieldMnemonic.ToString.PadRight(2, " "))
-                                    If strBreak = CType(kvp.Value, M_FIELD_MASTER).FieldMnemonic.ToString.PadRight(2, " ") + " - " + CType(kvp.Value, M_FIELD_MASTER).FieldName Then
+                                    Me.PE0010.qcbBreak.AddItem(_fld.FieldMnemonic.PadRight(2, " ") + " - " + _fld.FieldName, _fld.FieldMnemonic.PadRight(2, " "))
+                                    If strBreak = CType(kvp.Value, M_FIELD_MASTER).FieldMnemonic.PadRight(2, " ") + " - " + CType(kvp.Value, M_FIELD_MASTER).FieldName Then
                                         Me.PE0010.qcbBreak.SelectedIndex = Me.PE0010.qcbBreak.FindStringExact(strBreak)
                                     End If
                                 End If

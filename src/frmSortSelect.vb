@@ -75,8 +75,8 @@ Public Class frmSortSelect
 
         tslInfo.Text = "Yr: " & TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear & "   Dist: " & TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo & "   Site: " & _
             TELTANORSystem.TELTANORNetBase.TELTANORClass.UserSite
-        tslDate.Text = Date.Today.ToShortDateString.ToString
-        tslTime.Text = Date.Now.ToShortTimeString.ToString
+        tslDate.Text = Date.Today.ToShortDateString
+        tslTime.Text = Date.Now.ToShortTimeString
 
         'Menu Icons
 
@@ -121,7 +121,7 @@ Public Class frmSortSelect
 
                 ' The display text is the code padded to two characters, then " - ", then the
                 ' field name. Submit and FindInTo both rely on this shape.
-                .Items.Add(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                .Items.Add(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
 
                 ' ValuesIn must hold at least sixteen elements, and none may be Nothing, since
                 ' .Length is read on each one. The array made by the declaration starts with
@@ -129,97 +129,97 @@ Public Class frmSortSelect
                 If _ValuesIn(0).Length > 0 Then
                     ' Only the incoming value is trimmed; SortCode is compared as it stands.
                     If _ValuesIn(0).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(1).Length > 0 Then
                     If _ValuesIn(1).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(2).Length > 0 Then
                     If _ValuesIn(2).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(3).Length > 0 Then
                     If _ValuesIn(3).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(4).Length > 0 Then
                     If _ValuesIn(4).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(5).Length > 0 Then
                     If _ValuesIn(5).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(6).Length > 0 Then
                     If _ValuesIn(6).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(7).Length > 0 Then
                     If _ValuesIn(7).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(8).Length > 0 Then
                     If _ValuesIn(8).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(9).Length > 0 Then
                     If _ValuesIn(9).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(10).Length > 0 Then
                     If _ValuesIn(10).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(11).Length > 0 Then
                     If _ValuesIn(11).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(12).Length > 0 Then
                     If _ValuesIn(12).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(13).Length > 0 Then
                     If _ValuesIn(13).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(14).Length > 0 Then
                     If _ValuesIn(14).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 
                 If _ValuesIn(15).Length > 0 Then
                     If _ValuesIn(15).Trim = SortCode Then
-                        AddTo(SortCode.ToString.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
+                        AddTo(SortCode.PadRight(2, " ") & " - " & CType(SField.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName)
                     End If
                 End If
 

@@ -199,11 +199,11 @@ Public Class ucPE0010
                     For Each sortDict As KeyValuePair(Of String, IMasterfileRetriever) In EntryPoint._SortDictionary
                         Dim fieldID As String = CType(sortDict.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldMnemonic
                         If fieldID = ValueIn Then
-                            .AddItem(fieldID.ToString.PadRight(2, " "c) & " - " & CType(sortDict.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName, fieldID.ToString.PadRight(2, " "c))
+                            .AddItem(fieldID.PadRight(2, " "c) & " - " & CType(sortDict.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName, fieldID.PadRight(2, " "c))
 
                             ' The earlier break choice is kept only if its display text still
                             ' appears exactly.
-                            If CurField = fieldID.ToString.PadRight(2, " "c) & " - " & CType(sortDict.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName Then
+                            If CurField = fieldID.PadRight(2, " "c) & " - " & CType(sortDict.Value, TELTANORSystem.Databases.GLDSYS.M_FIELD_MASTER).FieldName Then
                                 .SelectedIndex = .FindStringExact(CurField)
                             End If
 
