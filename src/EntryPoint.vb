@@ -446,7 +446,6 @@ Module EntryPoint
         'Load the masterfile dictionary
         dctDistrict = QSSXDSProxy.ReturnMFAsObjectDictionary(MyMasterFileDictionary, New GLDSYS.DISTRICT(Nothing), _MySocketProxy.ServerDataType)
 
-        Dim district As String = TELTANORClass.UserDiNo
         ' Every later step of this callback reads the layout from objDistrict: slot ids, object
         ' and subobject locations.
         objDistrict = GetDistrict(TELTANORClass.UserDiNo, TELTANORClass.UserYear)

@@ -186,9 +186,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub treeMain_MouseDown(sender As Object, e As MouseEventArgs) Handles treeMain.MouseDown
         treeMain.SelectedNode = Nothing
-        Dim tvhti As TreeViewHitTestInfo = treeMain.HitTest(e.Location)
 
-        If tvhti.Location = TreeViewHitTestLocations.PlusMinus Then
+        If treeMain.HitTest(e.Location).Location = TreeViewHitTestLocations.PlusMinus Then
             _UserExpandingSpeedLinks = True
         End If
     End Sub

@@ -758,8 +758,7 @@ Partial Public Class frmMain
 
         ' The value must contain "#". The text before the first "#" is returned, so "COL#12" gives
         ' "COL".
-        Dim idx As Integer = theValueString.IndexOf("#")
-        Return theValueString.Substring(0, idx)
+        Return theValueString.Substring(0, theValueString.IndexOf("#"))
 
     End Function
 
@@ -916,8 +915,7 @@ Partial Public Class frmMain
 
                     Dim mfid As String = Trim(link.MasterFileID)
                     If link.Parent IsNot Nothing Then
-                        Dim pnode As TreeNode = link.Parent
-                        If pnode.Text = "Favorites" Then
+                        If link.Parent.Text = "Favorites" Then
                             ' In order to retain the fact that it is a favorite
                             ' we save it in format *<mfid>
                             sb.Append("*" & mfid & "#")

@@ -746,8 +746,7 @@ Partial Public Class frmMain
 
         For Each child As TreeNode In children
 
-            Dim m As String = GetTopOrSub(child)
-            Dim n As String = CStr(ctr) & m
+            Dim n As String = CStr(ctr) & GetTopOrSub(child)
             child.Tag = n
             ' If two nodes share a full path, the first one found is given this tag too.
             Dim t As TreeNode = getNodeFromFullPath(treeMain, child.FullPath)

@@ -418,10 +418,8 @@ Friend Class frmPE0010Data
 
         'Status Strip
 
-        Dim strI As String
-        strI = "Yr: " & (getFullYear(TELTANORNetBase.TELTANORClass.UserYear) & " Dist: " & TELTANORNetBase.TELTANORClass.UserDiNo & " Site: " & ProcessSiteNumber(TELTANORNetBase.TELTANORClass.UserSite))
+        tslInfo.Text = "Yr: " & (getFullYear(TELTANORNetBase.TELTANORClass.UserYear) & " Dist: " & TELTANORNetBase.TELTANORClass.UserDiNo & " Site: " & ProcessSiteNumber(TELTANORNetBase.TELTANORClass.UserSite))
 
-        tslInfo.Text = strI
 
 
     End Sub
@@ -977,11 +975,9 @@ Friend Class frmPE0010Data
         For Each row In qgrdTransactions.Rows
             Try
                 dr = dt.NewRow()
-                Dim TempVal As String
-                TempVal = StripAcct(row.Cells(ACCT_COL).Value.ToString)
                 ' Account, amount and description go through GetFixedLengthString with widths 50,
                 ' 13 and 30. These match the MaxLength set on each DataTable column above.
-                dr("Account") = TELTANORNetBase.CoreRoutines.GetFixedLengthString(TempVal, 50, " "c, True)
+                dr("Account") = TELTANORNetBase.CoreRoutines.GetFixedLengthString(StripAcct(row.Cells(ACCT_COL).Value.ToString), 50, " "c, True)
                 ' Only the first letter of the type is sent: "Enc" becomes "E" and "Liq" becomes
                 ' "L". This fits the one-character Type column.
                 dr("Type") = Microsoft.VisualBasic.Left(row.Cells(TYPE_COL).Value.ToString(), 1)

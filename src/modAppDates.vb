@@ -110,8 +110,7 @@ Module modAppDates
     While Not BooToCheckFor
       System.Windows.Forms.Application.DoEvents()
     End While
-    Dim tmp As Boolean = True
-    Return tmp
+    Return True
 
   End Function
 End Module
