@@ -679,7 +679,7 @@ Partial Public Class frmMain
     Private Function padExtRef(ByVal extRef As String) As String
 
         ' Input that is blank, all spaces or Nothing is returned unchanged, spaces included.
-        If Not String.IsNullOrEmpty(Trim(extRef)) Then extRef = CoreRoutines.GetFixedLengthString(Trim(extRef), 6, "0"c, False)
+        If Not String.IsNullOrEmpty(Trim(extRef)) Then extRef = CoreRoutines.GetFixedLengthString(Trim(extRef), EMP_EXT_REF_LEN, "0"c, False)
 
         Return extRef
 

@@ -308,7 +308,7 @@ Partial Public Class frmMain
         _IsForcedTermination = True
         ' Environment.Exit does not return, so the flag is set before the call. The process ends
         ' with exit code -1.
-        System.Environment.Exit(-1)
+        System.Environment.Exit(EXIT_ABORTIVE)
     End Sub
 
 #End Region

@@ -845,11 +845,11 @@ Friend Class frmPE0010Data
             SetupGridAcct()
             ' The account column is added first, so that it lands at ACCT_COL = 0.
             .Columns.Add(_AcctCol)
-            .Columns.Item(0).Name = "Account"
+            .Columns.Item(ACCT_COL).Name = "Account"
             If Not _booDistrictFound Then
-                .Columns.Item(0).HeaderText = "Account"
+                .Columns.Item(ACCT_COL).HeaderText = "Account"
             Else
-                .Columns.Item(0).HeaderText = CurrentDistRecord.AcctTitle
+                .Columns.Item(ACCT_COL).HeaderText = CurrentDistRecord.AcctTitle
             End If
             .Columns.Item("Account").Width = 350
             .Columns.Item("Account").ReadOnly = True
