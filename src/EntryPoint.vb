@@ -760,9 +760,9 @@ Module EntryPoint
 
             ' Same rule as the STRS columns. A "0" count skips the loop, and a non-numeric count
             ' throws.
-            Dim iAutoCheckGridColumnCount As Integer = CInt(SettingsPERSFormColCount) - 1
+            Dim iPERSGridColumnCount As Integer = CInt(SettingsPERSFormColCount) - 1
             j = 0
-            Do While j <= iAutoCheckGridColumnCount
+            Do While j <= iPERSGridColumnCount
                 ReDim Preserve SettingsPERSFormColWidths(CInt(SettingsPERSFormColCount) - 1)
                 SettingsPERSFormColWidths(j) = QSSXDSProxy.SettingValue("GENERAL",
                     "PERSFormColWidths" & j.ToString(), "0")

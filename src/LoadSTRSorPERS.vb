@@ -108,7 +108,7 @@ Public Class LoadSTRSorPERS
     ' name and a 1-character ready flag. Slot 3 starts at 3*11+2 = 35, with its name at 35-44 and
     ' its flag at 45.
     If MH.strStatus = "03" Then
-      Dim AllBlank As Boolean = False
+      Dim AnyFileReady As Boolean = False
       _FilesOK = True
       Dim tmpi As Integer
       For tmpi = 0 To 49
@@ -120,10 +120,10 @@ Public Class LoadSTRSorPERS
           ' is what SubmitInfo later sends. A blank slot stays empty and is not sent.
           _CheckPayrollFileParms.FileName(tmpi) = RTrim(strRecords(0).Substring(n, 10))
           If RTrim(strRecords(0).Substring(n, 10)).Length > 0 Then
-            ' A named file flagged other than "Y" fails the whole check. AllBlank turns True once
+            ' A named file flagged other than "Y" fails the whole check. AnyFileReady turns True once
             ' any named file is flagged "Y".
             If strRecords(0).Substring(n + 10, 1) = "Y" Then
-              AllBlank = True
+              AnyFileReady = True
             Else
               _FilesOK = False
             End If
@@ -132,7 +132,7 @@ Public Class LoadSTRSorPERS
       Next tmpi
 
       ' If no named file was flagged "Y", the check fails.
-      If AllBlank = False Then _FilesOK = False
+      If AnyFileReady = False Then _FilesOK = False
     End If
 
     _IsChecking = False
@@ -157,12 +157,12 @@ Public Class LoadSTRSorPERS
       Return
     End If
 
-    Dim intcount As Integer
+    Dim intRecSize As Integer
 
     ' The record size in the header sets the width used to cut the cached records into script
     ' lines.
-    intcount = MH.strRec_Size
-    Dim strCheckPayrollFile() As String = SplitRecords(strRecords, intcount)
+    intRecSize = MH.strRec_Size
+    Dim strScriptLines() As String = SplitRecords(strRecords, intRecSize)
 
     Dim sb As StringBuilder
 
@@ -179,10 +179,10 @@ Public Class LoadSTRSorPERS
 
       ' Each line gets 2 extra characters for the CR LF that AppendLine adds. For 10 lines of 80
       ' characters, the capacity is 820.
-      sb = New StringBuilder((intcount + 2) * strCheckPayrollFile.Length)
+      sb = New StringBuilder((intRecSize + 2) * strScriptLines.Length)
 
-      For x As Integer = 0 To UBound(strCheckPayrollFile)
-        sb.AppendLine(strCheckPayrollFile(x))
+      For x As Integer = 0 To UBound(strScriptLines)
+        sb.AppendLine(strScriptLines(x))
       Next x
       EntryPoint.JobScriptForm.RichText = sb.ToString
 

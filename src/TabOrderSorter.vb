@@ -46,16 +46,16 @@ Public Class TabOrderSorter
 
         ' Sort uses this instance's ComparisonMethod, so the method must be copied in before
         ' sorting.
-        Dim preserve As TabOrderSorter = New TabOrderSorter    'intantiate instance of self
+        Dim comparer As TabOrderSorter = New TabOrderSorter    'intantiate instance of self
         Dim TBIndex As Integer = 0
-        preserve.ComparisonMethod = _ComparisonMethod
+        comparer.ComparisonMethod = _ComparisonMethod
 
         For n = 0 To allControls.Count - 1
             MyList.Add(DirectCast(allControls(n), Control))
         Next
 
         If MyList.Count > 0 Then
-            MyList.Sort(preserve)
+            MyList.Sort(comparer)
             For n = 0 To MyList.Count - 1
                 ' TabIndex keeps rising across nesting levels, so a child's index can be larger
                 ' than its siblings would need but stays in sorted order.
@@ -71,16 +71,16 @@ Public Class TabOrderSorter
         Dim allControls As ArrayList = getAllControlsOnContainer(IControl, True)
         Dim MyList As List(Of Control) = New List(Of Control)
 
-        Dim preserve As TabOrderSorter = New TabOrderSorter    'intantiate instance of self
+        Dim comparer As TabOrderSorter = New TabOrderSorter    'intantiate instance of self
         Dim TBIndex As Integer = 0
-        preserve.ComparisonMethod = _ComparisonMethod
+        comparer.ComparisonMethod = _ComparisonMethod
 
         For n = 0 To allControls.Count - 1
             MyList.Add(DirectCast(allControls(n), Control))
         Next
 
         If MyList.Count > 0 Then
-            MyList.Sort(preserve)
+            MyList.Sort(comparer)
             For n = 0 To MyList.Count - 1
                 MyList.Item(n).TabIndex = TBIndex
                 TBIndex = TBIndex + 1

@@ -386,7 +386,7 @@ Public Class ValidateAccount
     ''' come back through the shared fields, not the return value.
     ''' </summary>
     Protected Friend Shared Function ValidateAccountClass(ByVal strMessage As String, ByVal PseudoMode As Boolean) As String()
-        Dim d1 As String() = Nothing
+        Dim result As String() = Nothing
         With _SCB
             .Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
             .ResetRecords()
@@ -426,7 +426,7 @@ Public Class ValidateAccount
             RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
         End Try
-        Return d1
+        Return result
     End Function
 
     Private Shared _IsProcessing As Boolean

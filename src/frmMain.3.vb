@@ -75,7 +75,7 @@ Partial Public Class frmMain
         SetupMenuIcons()
 
         ' Get the toolbar set up.
-        SeupToolbar()
+        SetupToolbar()
 
         SetUpOtherIcons()
 
@@ -218,7 +218,7 @@ Partial Public Class frmMain
         ' The upper bound is Length - 1, so a 100-byte file gets 100 elements and an empty file
         ' gets an empty array.
         ReDim bytesG(fileStream.Length - 1)
-        Dim nn As Integer = fileStream.Read(bytesG, 0, fileStream.Length)
+        Dim bytesRead As Integer = fileStream.Read(bytesG, 0, fileStream.Length)
 
         ' SaveSettings stores the byte count of each array as ALLSETTINGSLENGTH_G, _D and _U.
         _SaveBytesG = bytesG
@@ -247,7 +247,7 @@ Partial Public Class frmMain
         End Try
         Dim bytesD() As Byte
         ReDim bytesD(fileStream.Length - 1)
-        nn = fileStream.Read(bytesD, 0, fileStream.Length)
+        bytesRead = fileStream.Read(bytesD, 0, fileStream.Length)
         _SaveBytesD = bytesD
         str = ByteArrayToString(bytesD)
 
@@ -274,7 +274,7 @@ Partial Public Class frmMain
         End Try
         Dim bytesU() As Byte
         ReDim bytesU(fileStream.Length - 1)
-        nn = fileStream.Read(bytesU, 0, fileStream.Length)
+        bytesRead = fileStream.Read(bytesU, 0, fileStream.Length)
         _SaveBytesU = bytesU
         str = ByteArrayToString(bytesU)
 
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 
     End Function
 
-    Private Sub HandleNodeLeftClick(ByVal e As TreeNode)
+    Private Sub HandleNodeLeftClick(ByVal node As TreeNode)
 
         ' set up params and show form
 
@@ -369,11 +369,11 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        If e Is Nothing Then
+        If node Is Nothing Then
             Exit Sub
         End If
 
-        tNode = e
+        tNode = node
 
 
         ' A checkbox click is consumed the same way, and the flag is cleared below instead of

@@ -402,7 +402,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub SeupToolbar()
+    Private Sub SetupToolbar()
 
         tsbPrint.Image = CType(TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap, System.Drawing.Image)
 

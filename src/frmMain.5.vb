@@ -22,30 +22,30 @@ Partial Public Class frmMain
         NodeList = GetAllNodes(treeMain)
         Dim Newname As StringBuilder
         Newname = New StringBuilder
-        Dim newtext As String
-        Dim NewTxt As String
+        Dim tagSuffix As String
+        Dim newTag As String
         Dim i As Integer = 0
         ' Tags count only LinkNodes, in the order GetAllNodes returns them. The tag is the running
         ' index followed by "T" for RecordType "G" and "S" otherwise. For example, the third
         ' LinkNode, with RecordType "G", gets "2T".
-        For Each TV As TreeNode In NodeList
-            If TV.GetType() Is GetType(LinkNode) Then
-                newtext = CType(IIf(DirectCast(TV, LinkNode).RecordType = "G", "T", "S"), String)
-                NewTxt = CStr(i) + newtext
-                TV.Tag = NewTxt
+        For Each node As TreeNode In NodeList
+            If node.GetType() Is GetType(LinkNode) Then
+                tagSuffix = CType(IIf(DirectCast(node, LinkNode).RecordType = "G", "T", "S"), String)
+                newTag = CStr(i) + tagSuffix
+                node.Tag = newTag
                 i = i + 1
             End If
         Next
 
         NodeList = GetAllNodes(treeMain)
         i = 0
-        For Each TV As TreeNode In NodeList
-            If TV.GetType() Is GetType(LinkNode) Then
+        For Each node As TreeNode In NodeList
+            If node.GetType() Is GetType(LinkNode) Then
                 Dim recType As String
                 Dim tagText As String
-                recType = CType(IIf(DirectCast(TV, LinkNode).RecordType = "G", "T", "S"), String)
+                recType = CType(IIf(DirectCast(node, LinkNode).RecordType = "G", "T", "S"), String)
                 tagText = CStr(i) + recType
-                TV.Tag = tagText
+                node.Tag = tagText
                 i = i + 1
             End If
         Next

@@ -36,7 +36,7 @@ Friend Class frmPE0010Data
     Private _PassedValidation As Boolean = False
     Private _IsDoingAdd As Boolean = False
 
-    Private Sub frmPE0010Data_FormClosing(sevdpr As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmPE0010Data_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Stop the Timers
         tmrStatus.Enabled = False
         ' Timers stop before settings are saved, so no tick runs while the form closes.
@@ -46,7 +46,7 @@ Friend Class frmPE0010Data
         SaveSettings()
     End Sub
 
-    Private Sub frmPE0010Data_Load(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPE0010Data_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub LoadMe()
@@ -80,7 +80,7 @@ Friend Class frmPE0010Data
         tsbClear.Enabled = True
     End Sub
 
-    Private Sub frmPE0010Data_Shown(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmPE0010Data_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.Activate()
         SetFormMode()
     End Sub
@@ -101,19 +101,19 @@ Friend Class frmPE0010Data
         AddEntryToGrid()
     End Sub
 
-    Private Sub tsbClear_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbClear.Click
+    Private Sub tsbClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbClear.Click
         ClearForm()
     End Sub
 
-    Private Sub tsmClear_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsmClear.Click
+    Private Sub tsmClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmClear.Click
         ClearForm()
     End Sub
 
-    Private Sub tmrStatus_Tick(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tmrStatus.Tick
+    Private Sub tmrStatus_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrStatus.Tick
         UpdateDateTimeInfo()
     End Sub
 
-    Private Sub tmrRotate_Tick(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tmrRotate.Tick
+    Private Sub tmrRotate_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrRotate.Tick
         ' Every 500 ms the message label is repainted.
         tslPE0010.Invalidate()
     End Sub
@@ -141,28 +141,28 @@ Friend Class frmPE0010Data
         End Try
     End Sub
 
-    Private Sub tsmClose_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsmClose.Click
-        DoClose(sevdpr)
+    Private Sub tsmClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmClose.Click
+        DoClose(sender)
     End Sub
 
-    Private Sub tsbClose_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbClose.Click
-        DoClose(sevdpr)
+    Private Sub tsbClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbClose.Click
+        DoClose(sender)
     End Sub
 
-    Private Sub tsbSaveClose_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbSaveClose.Click
+    Private Sub tsbSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveClose.Click
         _SaveClose = True
         DoSave()
     End Sub
 
-    Private Sub tsbSave_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbSave.Click
+    Private Sub tsbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSave.Click
         DoSave()
     End Sub
 
-    Private Sub tsbPrintForm_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.Click
+    Private Sub tsbPrintForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.Click
         PrintForm()
     End Sub
 
-    Private Sub tsmPrint_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsmPrint.Click
+    Private Sub tsmPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmPrint.Click
         PrintForm()
     End Sub
 
@@ -174,16 +174,16 @@ Friend Class frmPE0010Data
         ValidateEntries()
     End Sub
 
-    Private Sub tsmSave_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsmSave.Click
+    Private Sub tsmSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSave.Click
         DoSave()
     End Sub
 
-    Private Sub tsbPrintForm_MouseEnter(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.MouseEnter, tsbSaveClose.MouseEnter, _
+    Private Sub tsbPrintForm_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintForm.MouseEnter, tsbSaveClose.MouseEnter, _
         tsbSave.MouseEnter, tsbClose.MouseEnter, tsmFile.MouseEnter
         Me.Activate()
     End Sub
 
-    Private Sub tsmSaveClose_Click(ByVal sevdpr As System.Object, ByVal e As System.EventArgs) Handles tsmSaveClose.Click
+    Private Sub tsmSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSaveClose.Click
         _SaveClose = True
         DoSave()
     End Sub
@@ -551,7 +551,7 @@ Friend Class frmPE0010Data
 
     End Sub
 
-    Private Sub DoClose(ByVal sevdpr As Object)
+    Private Sub DoClose(ByVal sender As Object)
         ' _SaveClose is set only while a save-and-close is under way. In that case the
         ' unsaved-changes prompt is skipped.
         If _SaveClose Then
@@ -564,7 +564,7 @@ Friend Class frmPE0010Data
 
                 If msgresult = Windows.Forms.DialogResult.No Then
 
-                    CloseForm(sevdpr)
+                    CloseForm(sender)
 
                 ElseIf msgresult = Windows.Forms.DialogResult.Yes Then
                     'Save the Record
@@ -579,7 +579,7 @@ Friend Class frmPE0010Data
 
                 End If
             Else
-                CloseForm(sevdpr)
+                CloseForm(sender)
 
             End If
 
